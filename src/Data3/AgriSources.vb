@@ -1,0 +1,36 @@
+Namespace Data3
+Partial Public Class AgriSources
+    Inherits Cap88TableBase(Of AgriSource)
+
+    Public Overrides Function GetOne(ByVal recordId As String) As AgriSource
+        ' Enum.Parse here is case-sensitive and throws ArgumentException for a name that is not a
+        ' member of the enum; a numeric string is accepted as the underlying value.
+        Return GetOne(System.Enum.Parse(GetType(Dataset3.DatasetFoodSourceType), recordId))
+    End Function
+    Public Overloads Function GetOne(ByVal recordId As Dataset3.DatasetFoodSourceType) As AgriSource
+        ' Single throws InvalidOperationException if no record, or more than one, has this food
+        ' source type.
+        Return (From r In MyBase.GetAll() Where r.FoodSourceType = recordId).Single
+    End Function
+
+    ''' <summary>
+    ''' Copies the nine meat, milk and vegetable fractions onto the record returned for Entered; the
+    ''' argument itself is not stored and no other record changes.
+    ''' </summary>
+    Public Sub SetEnteredValues(ByVal entered As AgriSource)
+        Dim source As AgriSource = GetOne(Dataset3.DatasetFoodSourceType.Entered)
+        source.MeatFractionAssessmentArea = entered.MeatFractionAssessmentArea
+        source.MeatFractionHomeProduced = entered.MeatFractionHomeProduced
+        source.MeatFractionImported = entered.MeatFractionImported
+
+        source.MilkFractionAssessmentArea = entered.MilkFractionAssessmentArea
+        source.MilkFractionHomeProduced = entered.MilkFractionHomeProduced
+        source.MilkFractionImported = entered.MilkFractionImported
+
+        source.VegetableFractionAssessmentArea = entered.VegetableFractionAssessmentArea
+        source.VegetableFractionHomeProduced = entered.VegetableFractionHomeProduced
+        source.VegetableFractionImported = entered.VegetableFractionImported
+    End Sub
+
+End Class
+End Namespace

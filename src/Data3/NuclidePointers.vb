@@ -1,0 +1,43 @@
+Namespace Data3
+Partial Public Class NuclidePointers
+    Inherits Cap88TableBase(Of NuclidePointer)
+
+    ''' <summary>
+    ''' Element names are matched case-sensitively and exactly as written, including lower-case
+    ''' def_cform, def_fms, def_class and the spelling lamda. Any missing element makes .Value
+    ''' throw, and the record is not built. Text fields are taken as they are, and numeric ones go
+    ''' through CInt or CDec.
+    ''' </summary>
+    Private Shared ReadOnly RecordFromElement As Func(Of XElement, NuclidePointer) =
+        Function(x) New NuclidePointer With {
+            .NuclideName = x.Element("NUCLIDE").Value,
+            .Solubility = Extensions.ToBoolean(x.Element("SOLUBILITY").Value),
+            .Element = CInt(x.Element("ELEMENT").Value),
+            .NucRec = CInt(x.Element("NUC_REC").Value),
+            .BitFlag = CInt(x.Element("BIT_FLAG").Value),
+            .Amad30 = CInt(x.Element("AMAD30").Value),
+            .Amad10 = CInt(x.Element("AMAD10").Value),
+            .Amad03 = CInt(x.Element("AMAD03").Value),
+            .Amad00 = CInt(x.Element("AMAD00").Value),
+            .Gas = CInt(x.Element("GAS").Value),
+            .Year = CInt(x.Element("YEAR").Value),
+            .Week = CInt(x.Element("WEEK").Value),
+            .Day = CInt(x.Element("DAY").Value),
+            .RadiationRisk1 = CDec(x.Element("RADRISK1").Value),
+            .IngRecord = CInt(x.Element("ING_RECORD").Value),
+            .RadiationRisk2 = CDec(x.Element("RADRISK2").Value),
+            .NrRecords = CInt(x.Element("NR_RECS").Value),
+            .NumberInhalation = CInt(x.Element("NUM_INH").Value),
+            .DefaultSize = CInt(x.Element("DEF_SIZE").Value),
+            .DefaultInhalation = CDec(x.Element("DEF_INH").Value),
+            .GastrointestinalIngestion = CDec(x.Element("GI_ING").Value),
+            .DefaultChemicalForm = x.Element("def_cform").Value,
+            .DefaultFms = x.Element("def_fms").Value,
+            .DefaultClass = x.Element("def_class").Value,
+            .Bvs = CDec(x.Element("B_vs").Value),
+            .Bvas = CDec(x.Element("B_vas").Value),
+            .Fm = CDec(x.Element("F_m").Value),
+            .Ff = CDec(x.Element("F_f").Value),
+            .Lambda = CDec(x.Element("lamda").Value)}
+End Class
+End Namespace

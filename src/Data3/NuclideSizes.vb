@@ -1,0 +1,97 @@
+Imports Cap88Pc.Dataset3
+
+
+Namespace Data3
+Partial Public Class NuclideSizes
+    Inherits Cap88TableBase(Of NuclideSize)
+
+    ''' <summary>
+    ''' Builds one entry per distinct nuclide name, nested as nuclide, chemical form, size, then
+    ''' allowed types.
+    ''' </summary>
+    Public Function GetShapedList() As List(Of ShapedNuclideSize)
+        Dim allSizes = GetAll()
+
+        ' This query is deferred and runs only as the loops below enumerate it; each inner query
+        ' rescans allSizes, so work grows with the square of the row count.
+        Dim shaped =
+            From nuclideName In
+                (From nucSize In allSizes
+                         Select nucSize.NuclideName).Distinct()
+            Select New With {
+                .NuclideName = nuclideName,
+                .ChemicalForms =
+                    From g1 In allSizes
+                    Where g1.NuclideName = nuclideName
+                    Select New With {
+                        .ChemicalFormName = g1.ChemicalForm.ToString(),
+                        .Sizes =
+                            From g2 In allSizes
+                            Where g2.NuclideName = nuclideName And g2.ChemicalForm = g1.ChemicalForm
+                            Select New With {.Size = g2.Size, .AllowedFms = g2.AllowedFms.Split(","c).ToList()}
+                    }
+            }
+
+        Dim listOfShapedNucSize As New List(Of ShapedNuclideSize)
+        For Each g1 In shaped
+
+            Dim shapedNucSize As New ShapedNuclideSize With {.NuclideName = g1.NuclideName}
+
+            For Each g2 In g1.ChemicalForms
+
+                Dim chemicalForm As New ChemicalForm With {.Name = g2.ChemicalFormName}
+                ' Each size here splits AllowedFms on commas without trimming spaces, so a Nothing
+                ' field throws at this point.
+                For Each g3 In g2.Sizes
+                    Dim cFormSize As New ChemicalFormSize With {.Size = g3.Size}
+                    cFormSize.AllowedFms = General.EnumNamesToList(Of NuclideFmsType)(g3.AllowedFms)
+                    chemicalForm.Sizes.Add(cFormSize)
+                Next
+
+                shapedNucSize.ChemicalForms.Add(chemicalForm)
+            Next
+            listOfShapedNucSize.Add(shapedNucSize)
+        Next
+        Return listOfShapedNucSize
+
+    End Function
+
+End Class
+
+Public Class RuleViolation
+    Public Property Message As String
+    Public Property PropertyName As String
+
+    Public Sub New()
+
+    End Sub
+
+    ''' <summary>
+    ''' Arguments take the property name first and the message second.
+    ''' </summary>
+    Public Sub New(propertyName As String, message As String)
+        Me.PropertyName = propertyName
+        Me.Message = message
+    End Sub
+End Class
+
+''' <summary>
+''' The lists start empty so GetShapedList can Add to them without a null check.
+''' </summary>
+Public Class ShapedNuclideSize
+    Public Property NuclideName As String
+    Public Property ChemicalForms As New List(Of ChemicalForm)
+End Class
+
+Public Class ChemicalForm
+    Public Property Name As String
+    Public Property Sizes As New List(Of ChemicalFormSize)
+End Class
+
+Public Class ChemicalFormSize
+    Public Property Size As Integer
+    Public Property AllowedFms As New List(Of NuclideFmsType)
+End Class
+
+
+End Namespace

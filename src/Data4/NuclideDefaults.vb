@@ -1,0 +1,20 @@
+Namespace Data4
+Partial Public Class NuclideDefaults
+    Inherits Cap88TableBase(Of NuclideDefault)
+
+    ''' <summary>
+    ''' Every child element is required. AtomicWeight goes through CInt, so "238.05" is stored as
+    ''' 238.
+    ''' </summary>
+    Private Shared ReadOnly RecordFromElement As Func(Of XElement, NuclideDefault) =
+        Function(x) New NuclideDefault With {
+            .ElementName = x.Element("ElementName").Value,
+            .AtomicWeight = CInt(x.Element("AtomicWeight").Value),
+            .GastrointestinalIngestion = CDec(x.Element("GastrointestinalIngestion").Value),
+            .DefaultInhalation = CDec(x.Element("DefaultInhalation").Value),
+            .VegetableXfer = CDec(x.Element("VegetableXfer").Value),
+            .ForageXfer = CDec(x.Element("ForageXfer").Value),
+            .MilkXfer = CDec(x.Element("MilkXfer").Value),
+            .BeefXfer = CDec(x.Element("BeefXfer").Value)}
+End Class
+End Namespace

@@ -1,0 +1,19 @@
+Namespace Data4
+Partial Public Class UsageRates
+    Inherits Cap88TableBase(Of UsageRate)
+
+    ''' <summary>
+    ''' Every child element is required, since a missing one makes .Value throw. Enum.Parse rejects
+    ''' unknown names. CInt rounds half to even, so "2.5" becomes 2.
+    ''' </summary>
+    Private Shared ReadOnly RecordFromElement As Func(Of XElement, UsageRate) =
+        Function(x) New UsageRate With {
+            .PopulationAge = CType([Enum].Parse(GetType(SharedEnums.DatasetPopulationAge), x.Element("PopulationAge").Value), SharedEnums.DatasetPopulationAge),
+            .TotalVegetables = CInt(x.Element("TotalVegetables").Value),
+            .TotalDairy = CInt(x.Element("TotalDairy").Value),
+            .TotalMilk = CInt(x.Element("TotalMilk").Value),
+            .TotalMeat = CInt(x.Element("TotalMeat").Value),
+            .DrinkingWater = CInt(x.Element("DrinkingWater").Value),
+            .Inhalation = CInt(x.Element("Inhalation").Value)}
+End Class
+End Namespace

@@ -1,0 +1,9 @@
+Namespace Dataset3
+''' <summary>
+''' Individual = 0 is the value of an unassigned field of this type.
+''' </summary>
+Public Enum DatasetRunType
+    Individual
+    Population
+End Enum
+End Namespace

@@ -1,0 +1,10 @@
+Namespace Dataset4
+''' <summary>
+''' Stack = 0 is the value of an unassigned field of this type.
+''' </summary>
+Public Enum DatasetSourceType
+    Stack
+    Area
+End Enum
+
+End Namespace

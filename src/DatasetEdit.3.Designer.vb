@@ -1,0 +1,62 @@
+Partial Class DatasetEdit
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents DataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn3 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn4 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn5 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn6 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents lblPlumeTypeCaption As System.Windows.Forms.Label
+    Friend WithEvents cboMaxExposedMidpoint As System.Windows.Forms.ComboBox
+    Friend WithEvents pnlPopulationFile As System.Windows.Forms.Panel
+    Friend WithEvents cboFoodSourceType As System.Windows.Forms.ComboBox
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents txtMilkCattleDensity As System.Windows.Forms.TextBox
+    Friend WithEvents txtVegetableCultivatedLandFraction As System.Windows.Forms.TextBox
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents txtBeefCattleDensity As System.Windows.Forms.TextBox
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents lblFoodSourceMeat As System.Windows.Forms.Label
+    Friend WithEvents txtFoodSourceMeatFractionAssessmentArea As System.Windows.Forms.TextBox
+    Friend WithEvents txtFoodSourceMeatFractionImported As System.Windows.Forms.TextBox
+    Friend WithEvents txtFoodSourceMeatFractionHomeProduced As System.Windows.Forms.TextBox
+    Friend WithEvents lblFoodSourceMilk As System.Windows.Forms.Label
+    Friend WithEvents txtFoodSourceMilkFractionAssessmentArea As System.Windows.Forms.TextBox
+    Friend WithEvents txtFoodSourceMilkFractionImported As System.Windows.Forms.TextBox
+    Friend WithEvents txtFoodSourceMilkFractionHomeProduced As System.Windows.Forms.TextBox
+    Friend WithEvents lblFoodSourceVegetable As System.Windows.Forms.Label
+    Friend WithEvents txtFoodSourceVegetableFractionAssessmentArea As System.Windows.Forms.TextBox
+    Friend WithEvents txtFoodSourceVegetableFractionImported As System.Windows.Forms.TextBox
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents txtFoodSourceVegetableFractionHomeProduced As System.Windows.Forms.TextBox
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents btnAddNuclide As System.Windows.Forms.Button
+    Friend WithEvents cboNuclides As System.Windows.Forms.ComboBox
+    Friend WithEvents btnRemoveNuclide As System.Windows.Forms.Button
+    Friend WithEvents cboChainLength As System.Windows.Forms.ComboBox
+    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents grdNuclides As System.Windows.Forms.DataGridView
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents lblNuclideCount As System.Windows.Forms.Label
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents txtDecayStep As System.Windows.Forms.TextBox
+    Friend WithEvents errorProvider As System.Windows.Forms.ErrorProvider
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents txtFormErrors As System.Windows.Forms.RichTextBox
+    Friend WithEvents DatasetInfo As System.Windows.Forms.TabPage
+    Friend WithEvents lblLastRunOn As System.Windows.Forms.Label
+    Friend WithEvents lblLastChangedOn As System.Windows.Forms.Label
+    Friend WithEvents Label48 As System.Windows.Forms.Label
+    Friend WithEvents Label47 As System.Windows.Forms.Label
+    Friend WithEvents dlgOpenWindFile As System.Windows.Forms.OpenFileDialog
+
+End Class
