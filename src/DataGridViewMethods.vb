@@ -1,3 +1,4 @@
+Imports System.Runtime.CompilerServices
 Imports System.Windows.Forms
 
 Public Module DataGridViewMethods
@@ -45,6 +46,7 @@ Public Module DataGridViewMethods
         FitGridToCells(grid)
     End Sub
 
+    <Extension()>
     Public Sub SetSourcesDepthType(ByRef grid As DataGridView,
                                    ByVal plumeSourceType As Dataset4.DatasetSourceType)
         If plumeSourceType = Dataset4.DatasetSourceType.Area Then
@@ -68,6 +70,7 @@ Public Module DataGridViewMethods
         Return sources
     End Function
 
+    <Extension()>
     Public Sub SetSources(ByRef grid As DataGridView, ByVal sources As List(Of Dataset4.Source))
         ' Sets the grid's values with the values from the sources List
         For i = 0 To sources.Count - 1
@@ -94,6 +97,7 @@ Public Module DataGridViewMethods
         FitGridToCells(grid)
     End Sub
 
+    <Extension()>
     Public Sub SetPlumes(ByRef grid As DataGridView, ByVal plumes As List(Of Decimal))
         ' Sets the visible plume windspeed grid with values from the 
         ' plumes list.
@@ -145,8 +149,8 @@ Public Module DataGridViewMethods
             grid.Columns.Add(columnIndex.ToString, columnIndex.ToString)
         Next
         ' Rows(rowIndex) expects the new row's index to equal the enum value, so N must be 0 and N
-        ' to NNW must be contiguous. Each header shows the direction's name.
-        For rowIndex = Dataset4.PopulationDirection.N To Dataset4.PopulationDirection.NNW
+        ' to NNE must be contiguous. Each header shows the direction's name.
+        For rowIndex = Dataset4.PopulationDirection.N To Dataset4.PopulationDirection.NNE
             grid.Rows.Add()
             grid.Rows(rowIndex).HeaderCell.Value = rowIndex.ToString
         Next
@@ -204,6 +208,7 @@ Public Module DataGridViewMethods
         Next
     End Sub
 
+    <Extension()>
     Public Sub SetGridDefaultValues(ByRef grid As DataGridView,
                                      ByVal value As Object)
         ' Populates entire grid with input value
@@ -219,6 +224,7 @@ Public Module DataGridViewMethods
     ''' that height; with no rows the loop never runs and row 0 is not touched. Hidden columns add
     ''' no width. Sources grid: 6 × 70 + 100 row headers + 1 = 521 pixels wide.
     ''' </summary>
+    <Extension()>
     Public Sub FitGridToCells(ByRef grid As DataGridView, Optional ByVal preserveHeight As Boolean = False)
         ' Resizes the datagridview so it is only as large as is needed to display all columns and rows
         Dim width As Int32 = 0
@@ -249,6 +255,7 @@ Public Module DataGridViewMethods
         Return grid.Rows(rowIndex).Cells(columnIndex).Value
     End Function
 
+    <Extension()>
     Public Sub SetGridCellValue(ByRef grid As DataGridView,
                                 ByVal rowIndex As Int32,
                                 ByVal columnIndex As Int32,
@@ -257,11 +264,14 @@ Public Module DataGridViewMethods
         grid.Rows(rowIndex).Cells(columnIndex).Value = value
     End Sub
 
+    <Extension()>
     Public Function GetGridVisibleColumnCount(ByRef grid As DataGridView) As Int32
         ' Returns the number of visibile columns in the input grid
-        Return grid.Columns.GetColumnCount(DataGridViewElementStates.Visible)
+        ' Counted column by column: under Mono, Columns.GetColumnCount(Visible) always gives 0.
+        Return grid.Columns.Cast(Of DataGridViewColumn)().Count(Function(x) x.Visible)
     End Function
 
+    <Extension()>
     Public Sub SetGridVisibleColumns(ByRef grid As DataGridView, ByVal count As Int32)
         ' Sets the visibility of the leftmost grid columns to True 
         ' and the rest to False.
@@ -271,6 +281,7 @@ Public Module DataGridViewMethods
         Next
     End Sub
 
+    <Extension()>
     Public Sub SetGridColumnHeaderText(ByRef grid As DataGridView,
                                        ByVal index As Int32,
                                        ByVal value As String)
@@ -278,6 +289,7 @@ Public Module DataGridViewMethods
         grid.Columns(index).HeaderText = value
     End Sub
 
+    <Extension()>
     Public Sub SetGridRowHeaderText(ByRef grid As DataGridView,
                                      ByVal index As Int32,
                                      ByVal value As Object)
@@ -296,6 +308,7 @@ Public Module DataGridViewMethods
     ''' Text colour is set on each column so that a disabled grid looks disabled. Re-enabling
     ''' restores black, not any colour set elsewhere.
     ''' </summary>
+    <Extension()>
     Public Sub EnableDisableGrid(ByRef grid As DataGridView, ByVal enabled As Boolean)
         ' Enable or disable an input grid
         Dim textColor As Color

@@ -189,7 +189,7 @@ Partial Public Class DatasetEdit
         End Select
 
         lblPlumeTypeCaption.Text = lblPlumeTypeCaptionText
-        grdPlumes.EnableDisableGrid()
+        grdPlumes.EnableDisableGrid(True)
         Select Case plumeType
             Case DatasetPlumeType.Buoyant, DatasetPlumeType.Momentum
                 grdPlumes.SetGridVisibleColumns(gridColCnt)

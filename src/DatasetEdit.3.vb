@@ -303,7 +303,7 @@ Partial Public Class DatasetEdit
         _propertyControls.Add("CreateChiQTable", chkCreateChiQTable)
         _propertyControls.Add("MaxExposedDirection", cboMaxExposedDirection)
         _propertyControls.Add("MaxExposedMidpoint", cboMaxExposedMidpoint)
-        _propertyControls.Add("MidPoints", grdPopulationMidpoints)
+        _propertyControls.Add("Midpoints", grdPopulationMidpoints)
         _propertyControls.Add("RunType", cboRunType)
         _propertyControls.Add("PopulationAge", cboPopulationAge)
         _propertyControls.Add("WindFileName", cboWindFileName)
@@ -340,7 +340,7 @@ Partial Public Class DatasetEdit
     End Sub
 
 #Region "Edit Data Tab"
-    Private Sub btnViewReports_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnViewReports_Click(sender As System.Object, e As System.EventArgs) Handles btnViewReports.Click
         ' The report folder exists only after reports are generated; Process.Start would fail on a
         ' missing path.
         If (Not System.IO.Directory.Exists(ReportFolder)) Then
@@ -348,6 +348,110 @@ Partial Public Class DatasetEdit
             Exit Sub
         End If
         Process.Start(ReportFolder)
+    End Sub
+
+#End Region
+
+#Region "Reports"
+
+    ' The report engine, a separate program that UserSettings.CopyFortranFiles puts in the Fortran
+    ' folder. It reads the dataset file it is given, and the population and wind files the dataset
+    ' names from beside it, and writes the reports to the Output folder (ReportFolder).
+    Private Const ReportEngineFileName As String = "Engine.exe"
+
+    ' The line of _reportFileLines that the next printed page starts with.
+    Private _reportLineIndex As Integer
+
+    Private Sub btnGenerateReports_Click(sender As System.Object, e As System.EventArgs) Handles btnGenerateReports.Click
+        If Not IsFormValid() Then
+            MsgBox("The dataset has errors (see the error list).  Correct them before generating reports.")
+            Exit Sub
+        End If
+
+        Dim fortranFolder As String = GetValidPath(My.Settings.FortranFilesFolder)
+        Dim reportName As String = DatasetFileNamePrefix.Replace(".", "")
+        Try
+            Me.Cursor = Cursors.WaitCursor
+            Dim ds As Dataset = GetDataset()
+            IO.File.WriteAllText(fortranFolder & reportName & ".dat", ds.GetFileText())
+            If ds.RunType = DatasetRunType.Population Then
+                IO.File.Copy(cboPopulationFileName.SelectedValue, fortranFolder & IO.Path.GetFileName(ds.PopulationFileName), True)
+            End If
+            IO.File.Copy(cboWindFileName.SelectedValue, fortranFolder & IO.Path.GetFileName(ds.WindFileName), True)
+
+            ' The reports of an earlier run are removed, so that only this run's reports are shown.
+            IO.Directory.CreateDirectory(ReportFolder)
+            For Each extension As String In {"syn", "gen", "wea", "sum", "fac", "con", "chi"}
+                IO.File.Delete(ReportFolder & "\" & reportName & "." & extension)
+            Next
+
+            Dim engineStart As New ProcessStartInfo(fortranFolder & ReportEngineFileName, """" & fortranFolder & reportName & ".dat""") With {
+                .UseShellExecute = False, .CreateNoWindow = True, .WorkingDirectory = fortranFolder}
+            Using engine As Process = Process.Start(engineStart)
+                engine.WaitForExit()
+                If engine.ExitCode <> 0 Then
+                    MsgBox("The report engine failed (exit code " & engine.ExitCode & ").  Reports were not generated.")
+                    Exit Sub
+                End If
+            End Using
+
+            LastRunOn = Now
+            lblLastRunOn.Text = LastRunOn.ToString()
+            LoadReports()
+        Catch ex As Exception
+            Dim msg As String = "Unexpected error generating reports: " & ex.Message
+            MsgBox(msg)
+            WriteToLog(msg, ex)
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Shows each report that ReportFolder holds for this dataset in its tab and enables its print
+    ''' choice. A report that is not there has its box cleared, its print choice disabled and its tab
+    ''' hidden in _hiddenReportTabs; shown tabs keep the order of their Tags.
+    ''' </summary>
+    Public Sub LoadReports()
+        Dim basePath As String = ReportFolder & "\" & DatasetFileNamePrefix.Replace(".", "") & "."
+        Dim reportTabs As List(Of TabPage) = tabReports.TabPages.Cast(Of TabPage)().Concat(If(_hiddenReportTabs, New List(Of TabPage))).
+            OrderBy(Function(t) CInt(t.Tag)).ToList()
+
+        _hiddenReportTabs = New List(Of TabPage)
+        tabReports.TabPages.Clear()
+        For Each reportTab As TabPage In reportTabs
+            ' The tab's Name is the report's extension, and its only control is the report's box.
+            Dim reportFile As String = basePath & reportTab.Name
+            Dim isPresent As Boolean = IO.File.Exists(reportFile)
+            reportTab.Controls(0).Text = If(isPresent, ReadTextFile(reportFile), "")
+            EnableDisableReportCheckBox(reportFile, isPresent)
+            If isPresent Then tabReports.TabPages.Add(reportTab) Else _hiddenReportTabs.Add(reportTab)
+        Next
+    End Sub
+
+    Private Sub reportPrintDocument_BeginPrint(sender As Object, e As Printing.PrintEventArgs) Handles reportPrintDocument.BeginPrint
+        _reportLineIndex = 0
+    End Sub
+
+    ''' <summary>
+    ''' Prints _reportFileLines from _reportLineIndex until the page is full or a line starting with
+    ''' a form feed (PrintReport puts each form feed at the start of a line) begins a new page.
+    ''' </summary>
+    Private Sub reportPrintDocument_PrintPage(sender As Object, e As Printing.PrintPageEventArgs) Handles reportPrintDocument.PrintPage
+        Dim reportFont As Font = txtReportSynopsis.Font
+        Dim lineHeight As Single = reportFont.GetHeight(e.Graphics)
+        Dim y As Single = e.MarginBounds.Top
+
+        Do While _reportLineIndex < _reportFileLines.Length
+            Dim line As String = _reportFileLines(_reportLineIndex)
+            ' A page that already holds lines ends at a form feed or when the next line won't fit.
+            If y > e.MarginBounds.Top AndAlso (line.StartsWith(vbFormFeed, StringComparison.Ordinal) OrElse y + lineHeight > e.MarginBounds.Bottom) Then Exit Do
+            e.Graphics.DrawString(line.TrimStart(vbFormFeed), reportFont, Brushes.Black, e.MarginBounds.Left, y)
+            y += lineHeight
+            _reportLineIndex += 1
+        Loop
+
+        e.HasMorePages = _reportLineIndex < _reportFileLines.Length
     End Sub
 
 #End Region

@@ -466,7 +466,7 @@ Public Class MDIParent
     End Sub
     Private Sub toolDEBUGTest1_Click(sender As System.Object, e As System.EventArgs) Handles toolDEBUGTest1.Click
         ' The sample dataset path is relative to the startup folder.
-        Dim filePath As String = General.GetValidPath(Application.StartupPath) & "Default Files\Datasets\SampleDataset1\SampleDataset1.dat"
+        Dim filePath As String = General.GetValidPath(AppDomain.CurrentDomain.BaseDirectory) & "Default Files\Datasets\SampleDataset1\SampleDataset1.dat"
         Dim textInputFile As String = General.ReadTextFile(filePath)
         Dim sourceDataset As New Dataset4.Dataset(textInputFile)
         Dim fileOutputText As String = sourceDataset.GetFileText()
@@ -779,11 +779,11 @@ Public Class MDIParent
                     dlgSaveFile.DefaultExt = ".dat"
                 ElseIf TypeOf fileEditForm Is PopulationFileEdit Then
                     dlgSaveFile.Filter = PopulationFileFilter
-                    dlgOpenFile.DefaultExt = ".pop"
+                    dlgSaveFile.DefaultExt = ".pop"
                     If dlgSaveFile.FileName = "" Then dlgSaveFile.InitialDirectory = My.Settings.PopFilesFolder
                 ElseIf TypeOf fileEditForm Is WindFileEdit Then
                     dlgSaveFile.Filter = WindFileFilter
-                    dlgOpenFile.DefaultExt = ".wnd"
+                    dlgSaveFile.DefaultExt = ".wnd"
                     If dlgSaveFile.FileName = "" Then dlgSaveFile.InitialDirectory = My.Settings.WindFilesFolder
                 End If
                 If dlgSaveFile.ShowDialog() = DialogResult.OK Then

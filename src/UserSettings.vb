@@ -111,7 +111,7 @@ Public Module UserSettings
     End Function
     Public Sub CopyFortranFiles(overwrite As Boolean)
         'copy Fortran files if possible 
-        Dim installedDir = Application.StartupPath & "\Default Files\"
+        Dim installedDir = AppDomain.CurrentDomain.BaseDirectory & "\Default Files\"
         Dim sourceDir = installedDir & "Fortran"
         Dim targetDir = My.Settings.FortranFilesFolder
         ' Copies only when both folders already exist. The target is not created here.
@@ -130,7 +130,7 @@ Public Module UserSettings
     Public Sub UpgradeUserFiles(Optional versionNumber As String = "")
         'attempt to upgrade original user file location (in Cap88Pc directory) to new location (in MyDocuments\Cap88)
         If versionNumber = "" Then versionNumber = General.GetAssemblyMajorMinorBuild
-        Dim appPath = Application.StartupPath & "\Default Files\" 'other version had these files on the first level
+        Dim appPath = AppDomain.CurrentDomain.BaseDirectory & "\Default Files\" 'other version had these files on the first level
         Select Case versionNumber
             Case "4.0.0"
                 ConfirmDefaultFolders()

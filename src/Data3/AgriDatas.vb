@@ -2,6 +2,10 @@ Namespace Data3
 Partial Public Class AgriDatas
     Inherits Cap88TableBase(Of AgriData)
 
+    Public Sub New()
+        MyBase.New(Cap88DatabaseContext.Cap88Database.Root.Elements("AgriData").Select(RecordFromElement).ToList())
+    End Sub
+
     ''' <summary>
     ''' Reads upper-case column names. CDec parses with the current culture, so decimal separators
     ''' must match it.

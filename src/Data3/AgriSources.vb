@@ -2,6 +2,26 @@ Namespace Data3
 Partial Public Class AgriSources
     Inherits Cap88TableBase(Of AgriSource)
 
+    Public Sub New()
+        MyBase.New(Cap88DatabaseContext.Cap88Database.Root.Elements("AgriSource").Select(RecordFromElement).ToList())
+    End Sub
+
+    ''' <summary>
+    ''' Reads elements named after the properties; FoodSourceType holds the enum member name.
+    ''' </summary>
+    Private Shared ReadOnly RecordFromElement As Func(Of XElement, AgriSource) =
+        Function(x) New AgriSource With {
+            .FoodSourceType = CType([Enum].Parse(GetType(Dataset3.DatasetFoodSourceType), x.Element("FoodSourceType").Value), Dataset3.DatasetFoodSourceType),
+            .VegetableFractionHomeProduced = CDec(x.Element("VegetableFractionHomeProduced").Value),
+            .VegetableFractionAssessmentArea = CDec(x.Element("VegetableFractionAssessmentArea").Value),
+            .VegetableFractionImported = CDec(x.Element("VegetableFractionImported").Value),
+            .MilkFractionHomeProduced = CDec(x.Element("MilkFractionHomeProduced").Value),
+            .MilkFractionAssessmentArea = CDec(x.Element("MilkFractionAssessmentArea").Value),
+            .MilkFractionImported = CDec(x.Element("MilkFractionImported").Value),
+            .MeatFractionHomeProduced = CDec(x.Element("MeatFractionHomeProduced").Value),
+            .MeatFractionAssessmentArea = CDec(x.Element("MeatFractionAssessmentArea").Value),
+            .MeatFractionImported = CDec(x.Element("MeatFractionImported").Value)}
+
     Public Overrides Function GetOne(ByVal recordId As String) As AgriSource
         ' Enum.Parse here is case-sensitive and throws ArgumentException for a name that is not a
         ' member of the enum; a numeric string is accepted as the underlying value.

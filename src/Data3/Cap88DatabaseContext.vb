@@ -13,7 +13,7 @@ Public Module Cap88DatabaseContext
 
     Sub New()
         ' Built from the executable's folder rather than the current working directory.
-        DbFile = System.Windows.Forms.Application.StartupPath & "\Data3\cap88v3.xml"
+        DbFile = AppDomain.CurrentDomain.BaseDirectory & "\Data3\cap88v3.xml"
         ' Runs on first use of any member of this module, so a missing or malformed file makes
         ' every member unusable.
         Cap88Database = XDocument.Load(DbFile)

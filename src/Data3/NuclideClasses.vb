@@ -2,6 +2,22 @@ Namespace Data3
 Partial Public Class NuclideClasses
     Inherits Cap88TableBase(Of NuclideClass)
 
+    Public Sub New()
+        MyBase.New(Cap88DatabaseContext.Cap88Database.Root.Elements("NuclideClass").Select(RecordFromElement).ToList())
+    End Sub
+
+    ''' <summary>
+    ''' Reads elements named after the properties.
+    ''' </summary>
+    Private Shared ReadOnly RecordFromElement As Func(Of XElement, NuclideClass) =
+        Function(x) New NuclideClass With {
+            .NuclideName = x.Element("NuclideName").Value,
+            .Fms = x.Element("Fms").Value,
+            .SurfaceRemovalRateConstant = CDec(x.Element("SurfaceRemovalRateConstant").Value),
+            .ScavengingCoefficient = CDec(x.Element("ScavengingCoefficient").Value),
+            .DepositionVelocity = CDec(x.Element("DepositionVelocity").Value),
+            .GravitationalVelocity = CDec(x.Element("GravitationalVelocity").Value)}
+
     Public Overrides Function GetOne(ByVal nuclidePlusFms As String) As NuclideClass
         ' Uses the base lookup, so the key must match the trimmed, comma-joined form with the same
         ' case.

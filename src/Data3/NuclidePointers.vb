@@ -2,6 +2,10 @@ Namespace Data3
 Partial Public Class NuclidePointers
     Inherits Cap88TableBase(Of NuclidePointer)
 
+    Public Sub New()
+        MyBase.New(Cap88DatabaseContext.Cap88Database.Root.Elements("NuclidePointer").Select(RecordFromElement).ToList())
+    End Sub
+
     ''' <summary>
     ''' Element names are matched case-sensitively and exactly as written, including lower-case
     ''' def_cform, def_fms, def_class and the spelling lamda. Any missing element makes .Value

@@ -5,6 +5,20 @@ Namespace Data3
 Partial Public Class NuclideSizes
     Inherits Cap88TableBase(Of NuclideSize)
 
+    Public Sub New()
+        MyBase.New(Cap88DatabaseContext.Cap88Database.Root.Elements("NuclideSize").Select(RecordFromElement).ToList())
+    End Sub
+
+    ''' <summary>
+    ''' Reads elements named after the properties; AllowedFms holds comma-separated letters.
+    ''' </summary>
+    Private Shared ReadOnly RecordFromElement As Func(Of XElement, NuclideSize) =
+        Function(x) New NuclideSize With {
+            .NuclideName = x.Element("NuclideName").Value,
+            .Size = CInt(x.Element("Size").Value),
+            .ChemicalForm = x.Element("ChemicalForm").Value,
+            .AllowedFms = x.Element("AllowedFms").Value}
+
     ''' <summary>
     ''' Builds one entry per distinct nuclide name, nested as nuclide, chemical form, size, then
     ''' allowed types.

@@ -2,6 +2,10 @@ Namespace Data4
 Partial Public Class AgriDatas
     Inherits Cap88TableBase(Of AgriData)
 
+    Public Sub New()
+        MyBase.New(Cap88DatabaseInits.Cap88Database.Root.Element("AgriData").Elements("Record").Select(RecordFromElement).ToList())
+    End Sub
+
     ''' <summary>
     ''' Same fields as the Data3 table, read under property-style element names. CDec parses with
     ''' the current culture.

@@ -2,6 +2,10 @@ Namespace Data4
 Partial Public Class NuclideDefaults
     Inherits Cap88TableBase(Of NuclideDefault)
 
+    Public Sub New()
+        MyBase.New(Cap88DatabaseInits.Cap88Database.Root.Element("NuclideDefault").Elements("Record").Select(RecordFromElement).ToList())
+    End Sub
+
     ''' <summary>
     ''' Every child element is required. AtomicWeight goes through CInt, so "238.05" is stored as
     ''' 238.

@@ -2,6 +2,15 @@ Namespace Data4
 Partial Public Class UsageRates
     Inherits Cap88TableBase(Of UsageRate)
 
+    Public Sub New()
+        MyBase.New(Cap88DatabaseInits.Cap88Database.Root.Element("UsageRate").Elements("Record").Select(RecordFromElement).ToList())
+    End Sub
+
+    Public Overloads Function GetOne(ByVal age As SharedEnums.DatasetPopulationAge) As UsageRate
+        ' Single throws if no record, or more than one, has this age.
+        Return (From r In MyBase.GetAll() Where r.PopulationAge = age).Single
+    End Function
+
     ''' <summary>
     ''' Every child element is required, since a missing one makes .Value throw. Enum.Parse rejects
     ''' unknown names. CInt rounds half to even, so "2.5" becomes 2.

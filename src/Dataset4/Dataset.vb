@@ -213,7 +213,7 @@ Public Class Dataset
         Dim sourceDepthLine = line + 1
         'read Height and Depth values together
         Sources.Clear()
-        For s = 0 To sourceCount - 1
+        For s As Integer = 0 To sourceCount - 1
             Sources.Add(New Source With {.Height = GetColumnValue(Of Decimal)(lines, line, s * 10 + 1, 10), _
                                                    .Depth = GetColumnValue(Of Decimal)(lines, sourceDepthLine, s * 10 + 1, 10)})
         Next
@@ -384,11 +384,11 @@ Public Class Dataset
         SetColumnValue(lines, NextLine(line), 1, Sources.Count, Justfication.Left)
 
         NextLine(line)
-        For s = 0 To Sources.Count - 1
+        For s As Integer = 0 To Sources.Count - 1
             SetColumnValue(lines, line, s * 10 + 1, 10, Sources(s).Height.ToScientific, Justfication.Left)
         Next
         NextLine(line)
-        For s = 0 To Sources.Count - 1
+        For s As Integer = 0 To Sources.Count - 1
             SetColumnValue(lines, line, s * 10 + 1, 10, Sources(s).Depth.ToScientific, Justfication.Left)
         Next
 
@@ -1472,7 +1472,7 @@ Public Class Dataset
 
         Dim hd = "Diameter"
         If SourceType = DatasetSourceType.Area Then hd = "Area"
-        For s = 0 To Sources.Count - 1
+        For s As Integer = 0 To Sources.Count - 1
             ValidateEquality("Sources.Height", "Source Height", Sources(s).Height, EqualityComparisonType.GreaterThanOrEqualTo, 0)
             ValidateEquality("Sources.Depth", "Source " & hd & " " & (s + 1), Sources(s).Depth, EqualityComparisonType.GreaterThan, 0)
         Next

@@ -1,0 +1,5 @@
+Namespace Data4
+Public Class ElementSpecialForm
+    Public Property ChemicalForm As String
+End Class
+End Namespace
