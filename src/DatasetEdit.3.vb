@@ -386,7 +386,7 @@ Partial Public Class DatasetEdit
             Next
 
             Dim engineStart As New ProcessStartInfo(fortranFolder & ReportEngineFileName, """" & fortranFolder & reportName & ".dat""") With {
-                .UseShellExecute = False, .CreateNoWindow = True, .WorkingDirectory = fortranFolder}
+                .UseShellExecute = False, .CreateNoWindow = True}
             Using engine As Process = Process.Start(engineStart)
                 engine.WaitForExit()
                 If engine.ExitCode <> 0 Then
