@@ -23,8 +23,6 @@ Public Module CompareObjects
     ''' Compares the lists element by element in order; element i is labelled "label i" (1-based).
     ''' Class elements are compared by their simple properties.
     ''' </summary>
-    ''' <param name="ignoreCase">Compare text values without regard to case.</param>
-    ''' <param name="valueFormat">Format for the values shown, or Nothing for their plain text.</param>
     ''' <param name="compareCount">Add a line when the two lists differ in length.</param>
     Public Sub CompareCollectionValues(ByRef result As String, ByVal newList As IEnumerable, ByVal oldList As IEnumerable, ByVal label As String,
                                        ByVal ignoreCase As Boolean, ByVal valueFormat As String, ByVal compareCount As Boolean)
@@ -39,14 +37,16 @@ Public Module CompareObjects
             Dim itemLabel = label & " " & (i + 1)
             If newItems(i) IsNot Nothing AndAlso Not IsSimpleType(newItems(i).GetType) Then
                 CompareSimpleObjectProperties(result, newItems(i), oldItems(i), itemLabel)
-            ElseIf Not AreEqual(newItems(i), oldItems(i), ignoreCase) Then
-                result &= GetChangeLine(itemLabel, newItems(i), oldItems(i), valueFormat)
+            Else
+                ComparePropertyValues(result, newItems(i), oldItems(i), itemLabel)
             End If
         Next
     End Sub
 
     Public Sub ComparePropertyValues(ByRef result As String, ByVal newValue As Object, ByVal oldValue As Object, ByVal label As String)
-        If Not AreEqual(newValue, oldValue, False) Then result &= GetChangeLine(label, newValue, oldValue, Nothing)
+        If Not AreEqual(newValue, oldValue) Then
+            result &= label & " changed from '" & If(oldValue, "").ToString & "' to '" & If(newValue, "").ToString & "'." & Environment.NewLine
+        End If
     End Sub
 
     Private Function IsSimpleType(ByVal type As Type) As Boolean
@@ -56,21 +56,11 @@ Public Module CompareObjects
     ''' <summary>
     ''' Text that is Nothing equals empty text; other values are compared with Equals.
     ''' </summary>
-    Private Function AreEqual(ByVal newValue As Object, ByVal oldValue As Object, ByVal ignoreCase As Boolean) As Boolean
+    Private Function AreEqual(ByVal newValue As Object, ByVal oldValue As Object) As Boolean
         If TypeOf newValue Is String OrElse TypeOf oldValue Is String Then
-            Return String.Compare(If(TryCast(newValue, String), ""), If(TryCast(oldValue, String), ""), ignoreCase) = 0
+            Return String.Equals(If(TryCast(newValue, String), ""), If(TryCast(oldValue, String), ""))
         End If
         Return Object.Equals(newValue, oldValue)
-    End Function
-
-    Private Function GetChangeLine(ByVal label As String, ByVal newValue As Object, ByVal oldValue As Object, ByVal valueFormat As String) As String
-        Return label & " changed from '" & GetValueText(oldValue, valueFormat) & "' to '" & GetValueText(newValue, valueFormat) & "'." & Environment.NewLine
-    End Function
-
-    Private Function GetValueText(ByVal value As Object, ByVal valueFormat As String) As String
-        If value Is Nothing Then Return ""
-        If valueFormat Is Nothing Then Return value.ToString
-        Return String.Format("{0:" & valueFormat & "}", value)
     End Function
 
 End Module

@@ -3,7 +3,6 @@
 ''' </summary>
 Public Enum Justfication
     Left
-    Right
 End Enum
 
 ''' <summary>
@@ -111,8 +110,7 @@ Public Module General
     ''' of the line reads as "".
     ''' </summary>
     ''' <remarks>
-    ''' Enums read by name or by number; Boolean reads "T" (see ToBoolean) as True; a Nullable
-    ''' reads "" as Nothing; numbers accept the exponent form that ToScientific writes, e.g.
+    ''' Enums read by name or by number; numbers accept the exponent form that ToScientific writes, e.g.
     ''' "1.000e+01", and whole-number types round it as CInt does. A blank or non-numeric text
     ''' read as a number throws.
     ''' </remarks>
@@ -130,18 +128,11 @@ Public Module General
     End Function
 
     Private Function ConvertColumnText(ByVal text As String, ByVal targetType As Type) As Object
-        Dim underlyingType = Nullable.GetUnderlyingType(targetType)
-        If underlyingType IsNot Nothing Then
-            If text = "" Then Return Nothing
-            targetType = underlyingType
-        End If
-
         If targetType Is GetType(String) Then Return text
         If targetType.IsEnum Then
             If IsInteger(text) Then Return [Enum].ToObject(targetType, CInt(text))
             Return [Enum].Parse(targetType, text)
         End If
-        If targetType Is GetType(Boolean) Then Return text.ToBoolean
         If targetType Is GetType(DateTime) Then Return DateTime.Parse(text)
         Return Convert.ChangeType(Decimal.Parse(text, Globalization.NumberStyles.Float), targetType)
     End Function
@@ -152,13 +143,13 @@ Public Module General
 
     ''' <summary>
     ''' Writes value into line lineNumber from column startColumn, adding lines and padding the
-    ''' line with spaces as far as needed. With a width the text is padded (Left: on the right) or
+    ''' line with spaces as far as needed. With a width the text is padded on the right or
     ''' cut to exactly width characters; without one it is written as it is. Text already to the
     ''' right of the written part stays.
     ''' </summary>
     ''' <remarks>
-    ''' Nothing is written as "", a Boolean as "T" or "F", a date as "MMM d, yyyy hh:mm tt", an
-    ''' enum by name, any other value by its ToString (a Decimal in full, e.g. "12.50").
+    ''' Nothing is written as "", an enum by name, any other value by its ToString (a Decimal in
+    ''' full, e.g. "12.50").
     ''' </remarks>
     Public Sub SetColumnValue(ByVal lines As List(Of String), ByVal lineNumber As Integer, ByVal startColumn As Integer, ByVal width As Integer, ByVal value As Object, ByVal justification As Justfication)
         Do While lines.Count < lineNumber
@@ -168,17 +159,12 @@ Public Module General
         Dim text As String
         If value Is Nothing Then
             text = ""
-        ElseIf TypeOf value Is Boolean Then
-            text = CBool(value).ToBooleanString("TF")
-        ElseIf TypeOf value Is DateTime Then
-            text = CDate(value).ToString("MMM d, yyyy hh:mm tt")
         Else
             text = value.ToString
         End If
 
         If width > 0 Then
-            If justification = Justfication.Right Then text = text.PadLeft(width) Else text = text.PadRight(width)
-            text = text.Substring(0, width)
+            text = text.PadRight(width).Substring(0, width)
         End If
 
         Dim line = lines(lineNumber - 1).PadRight(startColumn - 1)

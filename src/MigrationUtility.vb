@@ -105,6 +105,10 @@ Public Class MigrationUtility
         Return True
     End Function
 
+    Private Sub MigrationUtility_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        DirectCast(Me.MdiParent, MDIParent).RemoveFormFromMenu(Me.Tag)
+    End Sub
+
     Private Sub AddLine(value As String)
         txtOutput.Text &= value & Environment.NewLine
         ' The copy runs on the UI thread, so each line is repainted immediately rather than

@@ -6,25 +6,21 @@ Imports Cap88Pc.Data4
 ''' the version 4 tables that the program reads.
 ''' </summary>
 Public Class DatabaseTests
-
-    Private Shared Function Find(Of T As Control)(form As Form, name As String) As T
-        Return CType(form.Controls.Find(name, True).Single, T)
-    End Function
+    Inherits TestFolders
 
     <Fact>
     Public Sub ConversionWritesADatabaseThatTheTablesReadBack()
-        Dim folder = Path.Combine(Path.GetTempPath(), "h45-" & Guid.NewGuid.ToString("N"))
-        Directory.CreateDirectory(folder)
+        Directory.CreateDirectory(_folder)
         Dim shipped = Cap88DatabaseInits.Cap88Database
         Try
             Using form As New ConvertDb3To4
                 form.Show()
-                Find(Of TextBox)(form, "txtV4Destination").Text = folder
+                Find(Of TextBox)(form, "txtV4Destination").Text = _folder
                 Find(Of Button)(form, "btnRun").PerformClick()
                 Assert.DoesNotContain("Error", Find(Of RichTextBox)(form, "txtOutput").Text)
             End Using
 
-            Cap88DatabaseInits.Cap88Database = XDocument.Load(Path.Combine(folder, "cap88v4.xml"))
+            Cap88DatabaseInits.Cap88Database = XDocument.Load(Path.Combine(_folder, "cap88v4.xml"))
             Dim states = New AgriDatas().GetAll
             Assert.Equal("Tennessee", states.Single(Function(x) x.StateAbbr = "TN").StateName)
             Assert.Equal(Data3.Cap88DatabaseContext.AgriDatas.GetAll.Count, states.Count)
@@ -49,7 +45,6 @@ Public Class DatabaseTests
             Assert.Same(cesium, cesium.Progeny.Single(Function(x) x.NuclideName = "Ba-137m").Parent)
         Finally
             Cap88DatabaseInits.Cap88Database = shipped
-            Directory.Delete(folder, True)
         End Try
     End Sub
 

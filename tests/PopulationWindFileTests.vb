@@ -1,4 +1,3 @@
-Imports System.Configuration
 Imports System.Reflection
 
 ''' <summary>
@@ -6,54 +5,23 @@ Imports System.Reflection
 ''' The settings point the population and wind folders at a copy of the shipped sample files.
 ''' </summary>
 Public Class PopulationWindFileTests
-    Implements IDisposable
+    Inherits TestFolders
 
-    ' My.Settings is Friend; its default instance is reached through its public base class.
-    Private Shared ReadOnly Settings As ApplicationSettingsBase = GetType(Cap88Pc.MDIParent).Assembly.GetType("Cap88Pc.My.MySettings").GetProperty("Default").GetValue(Nothing)
-    Private Shared ReadOnly FolderSettings As String() = {"PopFilesFolder", "PopFilesFolderIncludeSubFolders", "WindFilesFolder", "WindFilesFolderIncludeSubFolders"}
-    Private ReadOnly _saved As New Dictionary(Of String, Object)
-    Private ReadOnly _folder As String = Path.Combine(Path.GetTempPath(), "h8-" & Guid.NewGuid.ToString("N"))
     Private ReadOnly _parent As New Cap88Pc.MDIParent
 
     Public Sub New()
-        Dim samples = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Default Files")
-        CopyFolder(Path.Combine(samples, "Population Files"), Path.Combine(_folder, "Population Files"))
-        CopyFolder(Path.Combine(samples, "Wind Files"), Path.Combine(_folder, "Wind Files"))
-        For Each name In FolderSettings
-            _saved(name) = Settings(name)
-        Next
-        Settings("PopFilesFolder") = Path.Combine(_folder, "Population Files")
-        Settings("PopFilesFolderIncludeSubFolders") = True
-        Settings("WindFilesFolder") = Path.Combine(_folder, "Wind Files")
-        Settings("WindFilesFolderIncludeSubFolders") = True
+        UseSampleFiles(False)
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
+    Public Overrides Sub Dispose()
         _parent.Dispose()
-        For Each name In _saved.Keys
-            Settings(name) = _saved(name)
-        Next
-        Directory.Delete(_folder, True)
-    End Sub
-
-    Private Shared Sub CopyFolder(source As String, target As String)
-        Directory.CreateDirectory(target)
-        For Each f In Directory.GetFiles(source)
-            File.Copy(f, Path.Combine(target, Path.GetFileName(f)))
-        Next
-        For Each d In Directory.GetDirectories(source)
-            CopyFolder(d, Path.Combine(target, Path.GetFileName(d)))
-        Next
+        MyBase.Dispose()
     End Sub
 
     Private Sub RunMenuHandler(name As String)
         GetType(Cap88Pc.MDIParent).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).
             Invoke(_parent, New Object() {_parent, EventArgs.Empty})
     End Sub
-
-    Private Shared Function Find(Of T As Control)(form As Form, name As String) As T
-        Return DirectCast(form.Controls.Find(name, True).Single, T)
-    End Function
 
     Private Function PopFile(name As String) As String
         Return Path.Combine(_folder, "Population Files", name)

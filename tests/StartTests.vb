@@ -1,45 +1,29 @@
-Imports System.Configuration
 Imports Cap88Pc
-
-' The test classes share My.Settings and Mono's one WinForms driver, so they run one at a time.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
 ''' Start, first run, migration utility, options and the Window menu. Each test points the folder
 ''' settings at a temp folder and puts the user's values back at the end.
 ''' </summary>
 Public Class StartTests
-    Implements IDisposable
+    Inherits TestFolders
 
     Private Shared ReadOnly FolderSettings As String() = {"DatasetFilesFolder", "PopFilesFolder", "WindFilesFolder", "FortranFilesFolder", "MessageLogsFolder"}
-    ' My.Settings is Friend; its default instance is reached through its public base class.
-    Private Shared ReadOnly Settings As ApplicationSettingsBase = GetType(MDIParent).Assembly.GetType("Cap88Pc.My.MySettings").GetProperty("Default").GetValue(Nothing)
-    Private ReadOnly _saved As New Dictionary(Of String, Object) From {{"PopFilesFolderIncludeSubFolders", Settings("PopFilesFolderIncludeSubFolders")}}
-    Private ReadOnly _temp As String = Path.Combine(Path.GetTempPath(), "StartTests" & Guid.NewGuid.ToString("N"))
-    Private ReadOnly _defaultFiles As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Default Files")
 
     Public Sub New()
+        MyBase.New("PopFilesFolderIncludeSubFolders")
         For Each name In FolderSettings
-            _saved(name) = Settings(name)
-            Settings(name) = Path.Combine(_temp, name)
+            SetSetting(name, Path.Combine(_folder, name))
         Next
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For Each name In _saved.Keys
-            Settings(name) = _saved(name)
-        Next
+    Public Overrides Sub Dispose()
+        MyBase.Dispose()
         Settings.Save()
-        If Directory.Exists(_temp) Then Directory.Delete(_temp, True)
     End Sub
-
-    Private Shared Function Find(Of T As Control)(form As Form, name As String) As T
-        Return CType(form.Controls.Find(name, True).Single, T)
-    End Function
 
     <Fact>
     Public Sub MigrationUtilityCopiesTheDefaultFilesAndConvertsAVersion3Dataset()
-        Dim v3Folder = Path.Combine(_defaultFiles, "Version 3 Datasets")
+        Dim v3Folder = Path.Combine(DefaultFiles, "Version 3 Datasets")
         Dim v3File = Directory.GetFiles(v3Folder, "*.dat").First
         Using form As New MigrationUtility(True)
             form.Show()
@@ -87,7 +71,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub OptionsSavesItsSettings()
-        Dim popFolder = Path.Combine(_temp, "Other Population Files")
+        Dim popFolder = Path.Combine(_folder, "Other Population Files")
         Using dialog As New Options
             dialog.Show()
             Find(Of TextBox)(dialog, "txtPopFilesSource").Text = popFolder
@@ -107,7 +91,7 @@ Public Class StartTests
     <Fact>
     Public Sub DebugTest1ShowsTheSampleDatasetEqualToItsOwnFileText()
         Using parent As New MDIParent
-            Dim toolStrip = CType(parent.Controls.Find("ToolStrip1", True).Single, ToolStrip)
+            Dim toolStrip = Find(Of ToolStrip)(parent, "ToolStrip1")
             CType(toolStrip.Items("toolDEBUGTest1"), ToolStripButton).PerformClick()
             Dim compareForm = parent.MdiChildren.OfType(Of CompareFiles).Single
             Assert.Contains(": 0 lines differ", Find(Of Label)(compareForm, "lblResult").Text)
@@ -119,7 +103,7 @@ Public Class StartTests
         Using parent As New MDIParent
             Dim menuWindow = CType(parent.MainMenuStrip.Items("menuWindow"), ToolStripMenuItem)
             Dim entries = Function() menuWindow.DropDownItems.Cast(Of ToolStripItem).Select(Function(x) x.Text).ToList
-            parent.OpenWindFile(Path.Combine(_defaultFiles, "Wind Files", "SampleA.wnd"))
+            parent.OpenWindFile(Path.Combine(DefaultFiles, "Wind Files", "SampleA.wnd"))
             Assert.Contains("SampleA.wnd", entries())
             parent.MdiChildren.Single.Close()
             Assert.DoesNotContain("SampleA.wnd", entries())
