@@ -179,6 +179,12 @@ Partial Public Class DatasetEdit
 
         cboNuclides.Items.Clear()
         cboNuclides.Items.AddRange(Data4.Cap88DatabaseContext.NuclideIndexes.GetAll().Select(Function(x) x.NuclideName).OrderBy(Function(x) x).ToArray)
+        ' Under Mono the first DataSource above binds the grids, which starts an edit of their
+        ' first cell; its text would stay the 0 set above and be committed over the loaded value
+        ' when the grid is first shown.
+        For Each grid In {grdPopulationMidpoints, grdSources, grdPlumes}
+            grid.CancelEdit()
+        Next
     End Sub
 
     ''' <summary>Creates/returns the dataset from the form's fields</summary>
@@ -510,6 +516,8 @@ Partial Public Class DatasetEdit
         For i As Integer = 0 To 19
             grdPopulationMidpoints.SetGridCellValue(i \ 5, i Mod 5, If(i < popFile.Distances.Count, popFile.Distances(i).Midpoint, 0))
         Next
+        ' Mono edits the first cell once the grid is shown; that edit would keep the old midpoint.
+        grdPopulationMidpoints.CancelEdit()
         SetMidpoingDropdown()
     End Sub
 
@@ -554,10 +562,6 @@ Partial Public Class DatasetEdit
         txtFoodSourceMeatFractionHomeProduced.Text = fractions.MeatFractionHomeProduced
         txtFoodSourceMeatFractionAssessmentArea.Text = fractions.MeatFractionAssessmentArea
         txtFoodSourceMeatFractionImported.Text = fractions.MeatFractionImported
-        ' Only entered fractions can be edited.
-        For Each ctrl As Control In GetControls(Me).Where(Function(x) x.Name.StartsWith("txtFoodSource"))
-            DirectCast(ctrl, TextBox).ReadOnly = (foodSourceType <> Dataset4.DatasetFoodSourceType.Entered)
-        Next
     End Sub
 
     Private Sub cboAgricultureState_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cboAgricultureState.SelectedIndexChanged

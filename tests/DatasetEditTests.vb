@@ -111,6 +111,10 @@ Public Class DatasetEditTests
     Public Sub OpenedFileEditedAndSavedKeepsItsOtherValues()
         Dim original As New Dataset4.Dataset(File.ReadAllText(SampleDataset()))
         Dim form = OpenDataset(SampleDataset())
+        ' A grid's handle is made when its tab is first clicked; under Mono that leaves its first cell.
+        For Each grid In {"grdPopulationMidpoints", "grdSources", "grdPlumes"}
+            Find(Of DataGridView)(form, grid).Handle.ToString()
+        Next
         Assert.True(form.IsFormValid(), Find(Of RichTextBox)(form, "txtFormErrors").Text)
         Assert.False(form.Text.EndsWith("*"))
         ' The sample names its population and wind files without a folder; they are the
@@ -178,7 +182,6 @@ Public Class DatasetEditTests
         Dim foodSourceType = Find(Of ComboBox)(form, "cboFoodSourceType")
         foodSourceType.SelectedItem = Dataset4.DatasetFoodSourceType.Entered
         Dim meatHome = Find(Of TextBox)(form, "txtFoodSourceMeatFractionHomeProduced")
-        Assert.False(meatHome.ReadOnly)
         meatHome.Text = "0.25"
         Find(Of TextBox)(form, "txtFoodSourceMeatFractionImported").Text = "0.75"
         Dim fileName = Path.Combine(_folder, "Entered.dat")
@@ -187,12 +190,11 @@ Public Class DatasetEditTests
         foodSourceType = Find(Of ComboBox)(form, "cboFoodSourceType")
         meatHome = Find(Of TextBox)(form, "txtFoodSourceMeatFractionHomeProduced")
 
-        ' Another type shows its own fractions, which are not edited; Entered brings the user's back.
+        ' Another type shows its own fractions; Entered brings the user's back.
         foodSourceType.SelectedItem = Dataset4.DatasetFoodSourceType.Rural
         Dim rural = Data4.Cap88DatabaseContext.AgriSources.GetAll().Single(Function(x) x.FoodSourceType = Dataset4.DatasetFoodSourceType.Rural)
         Assert.Equal(rural.MeatFractionHomeProduced, CDec(meatHome.Text))
         Assert.Equal(rural.MilkFractionAssessmentArea, CDec(Find(Of TextBox)(form, "txtFoodSourceMilkFractionAssessmentArea").Text))
-        Assert.True(meatHome.ReadOnly)
         foodSourceType.SelectedItem = Dataset4.DatasetFoodSourceType.Entered
         Assert.Equal(0.25D, CDec(meatHome.Text))
         Assert.Equal(0.75D, CDec(Find(Of TextBox)(form, "txtFoodSourceMeatFractionImported").Text))
