@@ -485,7 +485,9 @@ Partial Public Class DatasetEdit
 
     ''' <summary>
     ''' Reads the previous text by calling Undo twice: the first restores the earlier text and the
-    ''' second re-applies the edit. With no undo history the box counts as unchanged.
+    ''' second re-applies the edit where Undo toggles one step; where it does not (Mono's undo
+    ''' list), the current text is typed back over it, so Undo still reverts the edit. With no undo
+    ''' history the box counts as unchanged.
     ''' </summary>
     Private Function TextBoxValueChanged(ByRef tbox As TextBox) As Boolean
         Dim currentText = tbox.Text
@@ -494,6 +496,7 @@ Partial Public Class DatasetEdit
             tbox.Undo()
             originalText = tbox.Text
             tbox.Undo()
+            If tbox.Text <> currentText Then tbox.SelectAll() : tbox.SelectedText = currentText
         End If
         Return currentText <> originalText
     End Function

@@ -141,8 +141,9 @@ Public Class PopulationFileEdit
 
     ''' <summary>
     ''' Reads the previous text by calling Undo twice: the first restores the earlier text and the
-    ''' second re-applies the edit. With no undo history the box counts as unchanged, so its
-    ''' Validating handler does nothing.
+    ''' second re-applies the edit where Undo toggles one step; where it does not (Mono's undo
+    ''' list), the current text is typed back over it, so Undo still reverts the edit. With no undo
+    ''' history the box counts as unchanged, so its Validating handler does nothing.
     ''' </summary>
     Private Function TextBoxValueChanged(ByRef tbox As TextBox) As Boolean
         Dim OriginalText = Nothing
@@ -152,8 +153,9 @@ Public Class PopulationFileEdit
             If .CanUndo Then
                 .Undo()
                 OriginalText = .Text
-                'Redo reverses an Undo
+                'Redo reverses an Undo, or the current text is typed back
                 .Undo()
+                If .Text <> CurrentText Then .SelectAll() : .SelectedText = CurrentText
             Else
                 OriginalText = CurrentText
             End If

@@ -99,7 +99,9 @@ Public Class WindFileEdit
     ''' <summary>
     ''' Tells whether the box's last edit changed its text. The standard TextBox keeps one undo
     ''' step, and Undo toggles it: the first Undo brings back the earlier text to read, and the
-    ''' second puts the current text back. With nothing to undo, the box counts as unchanged.
+    ''' second puts the current text back. Mono keeps an undo list instead, so there the current
+    ''' text is typed back over it, and Undo still reverts the edit. With nothing to undo, the box
+    ''' counts as unchanged.
     ''' </summary>
     Private Function TextBoxValueChanged(ByRef tbox As TextBox) As Boolean
         Dim firstUndoText As Object = Nothing
@@ -110,6 +112,7 @@ Public Class WindFileEdit
                 .Undo()
                 firstUndoText = .Text
                 .Undo()
+                If .Text <> beforeUndoValue Then .SelectAll() : .SelectedText = beforeUndoValue
             Else
                 firstUndoText = beforeUndoValue
             End If

@@ -56,6 +56,20 @@ Public Class DatasetEditTests
         Return Find(Of DataGridView)(form, "grdNuclides").Rows.Cast(Of DataGridViewRow).Select(Function(x) CStr(x.Cells("NuclideName").Value)).ToArray
     End Function
 
+    ''' <summary>
+    ''' Types " East" at the end of the box (SelectedText, which Mono records for undo as typing
+    ''' does), lets the form's own Validating handler see it, then saves the file.
+    ''' </summary>
+    Private Sub TypeAtTheEndAndSave(Of T As {New, Form, IFileNameForm})(form As T, boxName As String)
+        Dim box = Find(Of TextBox)(form, boxName)
+        box.SelectionStart = box.TextLength
+        box.SelectedText = " East"
+        form.ValidateChildren()
+        Assert.EndsWith(" East", box.Text)
+        Assert.Contains(" East", Find(Of RichTextBox)(form, "txtFormChanges").Text)
+        Assert.True(_parent.SaveFileEditForm(form))
+    End Sub
+
     <Fact>
     Public Sub NewDatasetFilledInAndSavedReopensWithTheSameValues()
         Dim form = NewDataset()
@@ -131,6 +145,23 @@ Public Class DatasetEditTests
         saved.FacilityCity = original.FacilityCity
         saved.LastChangedOn = original.LastChangedOn
         Assert.Equal("", saved.GetChanges(original))
+    End Sub
+
+    ''' <summary>Text typed into a box of each of the three editors stays once the box is left.</summary>
+    <Fact>
+    Public Sub TextTypedIntoABoxOfEachEditorIsKeptAndSaved()
+        Dim popFileName = Path.Combine(_folder, "Population Files", "SampleA.pop")
+        _parent.OpenPopulationFile(popFileName)
+        TypeAtTheEndAndSave(_parent.MdiChildren.OfType(Of PopulationFileEdit).Single, "txtLocation")
+        Assert.Equal("North Plant East", New Dataset4.PopulationFile(File.ReadAllText(popFileName), popFileName).Location)
+
+        Dim windFileName = Path.Combine(_folder, "Wind Files", "SampleA.wnd")
+        _parent.OpenWindFile(windFileName)
+        TypeAtTheEndAndSave(_parent.MdiChildren.OfType(Of WindFileEdit).Single, "txtStationName")
+        Assert.Equal("Riverton Airport East", File.ReadLines(windFileName).First)
+
+        TypeAtTheEndAndSave(OpenDataset(SampleDataset()), "txtFacilityName")
+        Assert.EndsWith(" East", New Dataset4.Dataset(File.ReadAllText(SampleDataset())).FacilityName)
     End Sub
 
     <Fact>
