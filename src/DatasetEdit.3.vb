@@ -206,8 +206,13 @@ Partial Public Class DatasetEdit
     End Sub
 
     Public Function IsDirty() As Boolean
-        ' Trimmed, so change text made only of whitespace counts as clean.
-        Return GetDataset().GetChanges(_sourceDataset).Trim() <> ""
+        ' Text that does not convert, such as letters left in a numeric box, is an unsaved edit.
+        Try
+            ' Trimmed, so change text made only of whitespace counts as clean.
+            Return GetDataset().GetChanges(_sourceDataset).Trim() <> ""
+        Catch ex As InvalidCastException
+            Return True
+        End Try
     End Function
 
 

@@ -36,6 +36,7 @@ Public Class MDIParent
             If Process.GetProcessesByName(Process.GetCurrentProcess.ProcessName).Count > 1 Then
                 MsgBox("An instance of Cap88 is already running. Only one instance allowed.")
                 Application.Exit()
+                Exit Sub
             End If
         Catch ex As Exception
         End Try

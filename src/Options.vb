@@ -7,13 +7,15 @@ Public Class Options
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Me.Cursor = Cursors.WaitCursor
         Try
+            ' Invalid folders keep the form open with their error icons.
             If AreOptionsValid() Then
                 SaveOptions()
+                Me.Close()
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+            Me.Close()
         End Try
-        Me.Close()
         Me.Cursor = Cursors.Default
     End Sub
 

@@ -194,10 +194,9 @@ Public Class PopulationFileEdit
             Dim gridrow As DataGridViewRow = grdPopulationDistances.Rows(row)
             For col As Integer = 0 To 4
                 DistanceValue = CDec(gridrow.Cells(col).Value)
-                ' Flattens the 4x5 grid into a distance index, for example row 2, column 3 gives
-                ' 13. The same index picks the Direction Values column, so both grids must keep
-                ' that column order.
-                Dim index = row * 5 + col
+                ' The index is the distance's place in the list, with zero cells skipped. The same
+                ' place picks the Direction Values column, which is where that distance is shown.
+                Dim index = GetDistances.Count
                 ' Only positive distances are saved. The value is rounded to a whole number with
                 ' Math.Round's default to-even rule, so 2.5 becomes 2.
                 If DistanceValue > 0 Then
@@ -254,10 +253,13 @@ Public Class PopulationFileEdit
             Catch
             End Try
 
+            ' Each handler is removed first, so a reloaded form does not get it twice.
             If TypeOf ctrl Is ComboBox Then
+                RemoveHandler DirectCast(ctrl, ComboBox).SelectedIndexChanged, AddressOf ComboAndCheckBoxes_Changed
                 AddHandler DirectCast(ctrl, ComboBox).SelectedIndexChanged, AddressOf ComboAndCheckBoxes_Changed
 
             ElseIf TypeOf ctrl Is CheckBox Then
+                RemoveHandler DirectCast(ctrl, CheckBox).CheckStateChanged, AddressOf ComboAndCheckBoxes_Changed
                 AddHandler DirectCast(ctrl, CheckBox).CheckStateChanged, AddressOf ComboAndCheckBoxes_Changed
 
             ElseIf TypeOf ctrl Is TextBox Then
@@ -266,16 +268,20 @@ Public Class PopulationFileEdit
                 Dim tag = If(ctrl.Tag, "")
                 Select Case tag.ToString.ToLower
                     Case "numeric"
+                        RemoveHandler DirectCast(ctrl, TextBox).Validating, AddressOf NumericTextBoxes_Validating
                         AddHandler DirectCast(ctrl, TextBox).Validating, AddressOf NumericTextBoxes_Validating
                     Case "integer"
+                        RemoveHandler DirectCast(ctrl, TextBox).Validating, AddressOf IntegerTextBoxes_Validating
                         AddHandler DirectCast(ctrl, TextBox).Validating, AddressOf IntegerTextBoxes_Validating
                     Case Else
+                        RemoveHandler DirectCast(ctrl, TextBox).Validating, AddressOf StringTextBoxes_Validating
                         AddHandler DirectCast(ctrl, TextBox).Validating, AddressOf StringTextBoxes_Validating
                 End Select
             End If
         Next
 
         ' Add census years
+        cboCensus.Items.Clear()
         For yr = Date.Today.Year To 1949 Step -1
             cboCensus.Items.Add(yr.ToString)
         Next
@@ -522,9 +528,14 @@ Public Class PopulationFileEdit
     End Sub
 
     Private Function IsDirty() As Boolean
-        ' Change text made only of whitespace counts as no change.
-        Dim hasNoChanges = GetPopulationFile().GetChanges(_sourcePopulationFile).Trim = ""
-        Return Not hasNoChanges
+        ' Text that does not convert, such as letters left in a numeric box, is an unsaved edit.
+        Try
+            ' Change text made only of whitespace counts as no change.
+            Dim hasNoChanges = GetPopulationFile().GetChanges(_sourcePopulationFile).Trim = ""
+            Return Not hasNoChanges
+        Catch ex As InvalidCastException
+            Return True
+        End Try
     End Function
 
     Public Function IsFormValid() As Boolean Implements IFileNameForm.IsFormValid

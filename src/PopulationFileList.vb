@@ -96,7 +96,8 @@ Public Class PopulationFileList
         grdPopFileList.DataSource = _popFiles
 
         ' The header glyph is where the current direction is kept. The next header click and the
-        ' next refresh read it back.
+        ' next refresh read it back. The column sorted before loses its glyph.
+        _sortedColumn.HeaderCell.SortGlyphDirection = Windows.Forms.SortOrder.None
         row.HeaderCell.SortGlyphDirection = sortDir
         _sortedColumn = row
 

@@ -44,6 +44,7 @@ Public Class UpgradeV4Db
         LogText("Opening the index file with location: " & sNdxFile)
         Dim oStr As New StreamReader(sNdxFile)
         Dim nucNdxNew As New NuclideIndexes(oStr.ReadToEnd())
+        oStr.Close()
 
         LogText("New file record count: " & nucNdxNew.GetAll.Count.ToString())
         Dim oDoc4 As New XDocument(Data4.Cap88DatabaseInits.Cap88Database) ' The current file

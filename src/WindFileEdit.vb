@@ -249,10 +249,13 @@ Public Class WindFileEdit
                 If ctrl.Tag.ToString.ToLower = "novalidation" Then Continue For
             Catch
             End Try
+            ' Each handler is removed first, so a reloaded form does not get it twice.
             Select Case True
                 Case TypeOf ctrl Is ComboBox
+                    RemoveHandler CType(ctrl, ComboBox).SelectedIndexChanged, AddressOf ComboAndCheckBoxes_Changed
                     AddHandler CType(ctrl, ComboBox).SelectedIndexChanged, AddressOf ComboAndCheckBoxes_Changed
                 Case TypeOf ctrl Is CheckBox
+                    RemoveHandler CType(ctrl, CheckBox).CheckStateChanged, AddressOf ComboAndCheckBoxes_Changed
                     AddHandler CType(ctrl, CheckBox).CheckStateChanged, AddressOf ComboAndCheckBoxes_Changed
                 ' The TextBox tag picks the handler: "numeric", "integer", or anything else, which
                 ' is checked as a plain string.
@@ -261,16 +264,20 @@ Public Class WindFileEdit
                     ttag = ttag.ToString.ToLower
                     Select Case ttag
                         Case "numeric"
+                            RemoveHandler CType(ctrl, TextBox).Validating, AddressOf NumericTextBoxes_Validating
                             AddHandler CType(ctrl, TextBox).Validating, AddressOf NumericTextBoxes_Validating
                         Case "integer"
+                            RemoveHandler CType(ctrl, TextBox).Validating, AddressOf IntegerTextBoxes_Validating
                             AddHandler CType(ctrl, TextBox).Validating, AddressOf IntegerTextBoxes_Validating
                         Case Else
+                            RemoveHandler CType(ctrl, TextBox).Validating, AddressOf StringTextBoxes_Validating
                             AddHandler CType(ctrl, TextBox).Validating, AddressOf StringTextBoxes_Validating
                     End Select
             End Select
         Next
 
         'set up timezone combo
+        Me.cboTimeZone.Items.Clear()
         For i As Integer = 0 To 23
             Me.cboTimeZone.Items.Add(i)
         Next
@@ -374,9 +381,14 @@ Public Class WindFileEdit
         Return (response.Count = 0)
     End Function
     Private Function IsDirty() As Boolean
-        Dim response As String = Me.GetWindFile.GetChanges(_sourceWindFile)
-        ' Change text that is only whitespace counts as no change.
-        Return (response.Trim <> "")
+        ' Text that does not convert, such as letters left in a numeric box, is an unsaved edit.
+        Try
+            Dim response As String = Me.GetWindFile.GetChanges(_sourceWindFile)
+            ' Change text that is only whitespace counts as no change.
+            Return (response.Trim <> "")
+        Catch ex As InvalidCastException
+            Return True
+        End Try
     End Function
     Public Function IsFormValid() As Boolean Implements IFileNameForm.IsFormValid
         If _initializingForm = True Then Return True

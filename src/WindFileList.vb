@@ -106,7 +106,8 @@ Public Class WindFileList
         ' Refresh source for sorted list
         grdWindFileList.DataSource = _windFiles
 
-        ' Update header display and remember column
+        ' Update header display and remember column; the column sorted before loses its glyph
+        _sortedColumn.HeaderCell.SortGlyphDirection = SortOrder.None
         col.HeaderCell.SortGlyphDirection = sortDir
         _sortedColumn = col
     End Sub

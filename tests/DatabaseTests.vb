@@ -49,6 +49,39 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
+    Public Sub TablesReadTheDatabaseDecimalsUnderACommaCulture()
+        ' Both databases are loaded before the culture changes.
+        Dim v3 = Data3.Cap88DatabaseContext.Cap88Database
+        Dim v4 = Cap88DatabaseInits.Cap88Database
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            Assert.Equal(0.014D, New Data3.AgriDatas().GetOne("AL").BeefDensity)
+            Assert.Equal(0.00001D, CType(New Data3.NuclideClasses().GetOne("Sr-90", "M"), Data3.NuclideClass).ScavengingCoefficient)
+            Assert.Equal(0.014D, New AgriDatas().GetOne("AL").BeefDensity)
+            Assert.Equal(0.076D, New AgriSources().GetAll.First.VegetableFractionHomeProduced)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Version3ShapedSizesListEachChemicalFormOnce()
+        Dim shipped = Data3.Cap88DatabaseContext.Cap88Database
+        Try
+            Data3.Cap88DatabaseContext.Cap88Database = XDocument.Parse("<Data>" &
+                "<NuclideSize><NuclideName>I-131</NuclideName><Size>1</Size><ChemicalForm>particulate</ChemicalForm><AllowedFms>F,M</AllowedFms></NuclideSize>" &
+                "<NuclideSize><NuclideName>I-131</NuclideName><Size>3</Size><ChemicalForm>particulate</ChemicalForm><AllowedFms>S</AllowedFms></NuclideSize>" &
+                "<NuclideSize><NuclideName>I-131</NuclideName><Size>0</Size><ChemicalForm>vapor</ChemicalForm><AllowedFms>V</AllowedFms></NuclideSize></Data>")
+            Dim iodine = New Data3.NuclideSizes().GetShapedList.Single
+            Assert.Equal({"particulate", "vapor"}, iodine.ChemicalForms.Select(Function(x) x.Name))
+            Assert.Equal({1, 3}, iodine.ChemicalForms(0).Sizes.Select(Function(x) x.Size))
+        Finally
+            Data3.Cap88DatabaseContext.Cap88Database = shipped
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub UsageRatesAreFoundByAge()
         Dim rate = Cap88DatabaseContext.UsageRates.GetOne(SharedEnums.DatasetPopulationAge.Five)
         Assert.Equal(SharedEnums.DatasetPopulationAge.Five, rate.PopulationAge)

@@ -98,8 +98,7 @@ Public Class DatasetTests
         Dim dep = Cap88DcfContext.DcfDcfPak2Dep
         Dim adult = dep.FindIndex(Function(l) l.StartsWith("Adult"))
         Dim sizeColumn = dep(adult + 1).IndexOf("1.000e+00")
-        Dim hdbFiles = {Cap88DcfContext.DcfAiHdb, Cap88DcfContext.DcfBbeGelHdb, Cap88DcfContext.DcfBbeSolHdb, Cap88DcfContext.DcfBbeSeqHdb,
-                        Cap88DcfContext.DcfBbiGelHdb, Cap88DcfContext.DcfBbiSolHdb, Cap88DcfContext.DcfBbiSeqHdb, Cap88DcfContext.DcfEt1Hdb, Cap88DcfContext.DcfEt2Hdb}
+        Dim hdbFiles = HdbTables()
         Dim firstOrgan = Enumerable.Range(0, 9).Sum(Function(r) Values(hdbFiles(r)(hdbLine).Substring(23))(0) * Values(dep(adult + 2 + r).Substring(sizeColumn, 9))(0))
         Assert.Equal(Values(firstOrgan.ToScientific)(0), Values(cesium(4))(0))
         Assert.Equal(26, Values(cesium(4)).Count)
@@ -113,6 +112,36 @@ Public Class DatasetTests
         Assert.True(Values(krypton(4)).All(Function(x) x = 0))
         Assert.Equal(Values(Cap88DcfContext.DcfFgr12iii1Dat(index.Fgr12iiiDat - 1).Substring(8))(1), Values(krypton(5))(0))
         Assert.Equal(Values(Cap88DcfContext.DcfFgr12iii3Dat(index.Fgr12iiiDat - 1).Substring(8))(1), Values(krypton(6))(0))
+    End Sub
+
+    ''' <summary>The nine HDB files, in the order of the deposition fractions' lines.</summary>
+    Private Shared Function HdbTables() As List(Of String)()
+        Return {Cap88DcfContext.DcfAiHdb, Cap88DcfContext.DcfBbeGelHdb, Cap88DcfContext.DcfBbeSolHdb, Cap88DcfContext.DcfBbeSeqHdb,
+                Cap88DcfContext.DcfBbiGelHdb, Cap88DcfContext.DcfBbiSolHdb, Cap88DcfContext.DcfBbiSeqHdb, Cap88DcfContext.DcfEt1Hdb, Cap88DcfContext.DcfEt2Hdb}
+    End Function
+
+    <Fact>
+    Public Sub EffectiveInhalationDoseTakesTheLargestRemainderOrganOutOfTheMean()
+        ' Every organ of the adult Cs-137 line is 1E-9 but brain, a remainder organ, at 99E-9. The
+        ' remainder is then half of brain plus the others' mean, 50, and the effective dose the
+        ' regular weights, 0.95, plus 0.05 of that: 3.45 times an organ's dose.
+        Dim ds = NewDataset()
+        ds.Nuclides(0).Size = 1D
+        Dim hdbLine = Cap88DatabaseContext.NuclideIndexes.GetOne("Cs-137").Hdb + 5 - 1
+        Dim shipped = HdbTables().Select(Function(f) f(hdbLine)).ToList
+        Try
+            For Each hdbFile In HdbTables()
+                Dim organs = Enumerable.Repeat("1E-9", 33).ToArray
+                organs(2) = "99E-9"
+                hdbFile(hdbLine) = hdbFile(hdbLine).Substring(0, 23) & String.Join(" ", organs)
+            Next
+            Dim inhalation = Values(ChainItemLines(ds.GetFileText(), "Cs-137")(4))
+            Assert.InRange(inhalation.Last / inhalation(0), 3.44D, 3.46D)
+        Finally
+            For r = 0 To 8
+                HdbTables()(r)(hdbLine) = shipped(r)
+            Next
+        End Try
     End Sub
 
     <Fact>

@@ -45,8 +45,10 @@ Public Class PopulationWindFileTests
         Find(Of TextBox)(form, "txtLatitude").Text = "36.5"
         Find(Of TextBox)(form, "txtLongitude").Text = "-85.25"
         Dim distances = Find(Of DataGridView)(form, "grdPopulationDistances")
+        ' A zero cell is left between the two distances: the second is shown, and typed into, in
+        ' the second Direction Values column.
         distances.Rows(0).Cells(0).Value = 1D
-        distances.Rows(0).Cells(1).Value = 3D
+        distances.Rows(0).Cells(2).Value = 3D
         Dim directions = Find(Of DataGridView)(form, "grdDirectionValues")
         directions.Rows(0).Cells(0).Value = 120D
         directions.Rows(15).Cells(1).Value = 4500D
@@ -86,6 +88,8 @@ Public Class PopulationWindFileTests
         Assert.Equal(13, saved.Nrads)
         Assert.Equal(original.Distances.Select(Function(x) x.Value), saved.Distances.Select(Function(x) x.Value))
         Assert.Equal(original.Distances.SelectMany(Function(x) x.DirectionValues), saved.Distances.SelectMany(Function(x) x.DirectionValues))
+        ' Reloaded after the save, the form lists each census year once.
+        Assert.Equal(Date.Today.Year - 1948, Find(Of ComboBox)(popForm, "cboCensus").Items.Count)
 
         Dim windLines = File.ReadAllLines(WindFile("SampleA.wnd"))
         _parent.OpenWindFile(WindFile("SampleA.wnd"))
@@ -95,6 +99,7 @@ Public Class PopulationWindFileTests
 
         windLines(0) = "Renamed Station"
         Assert.Equal(windLines, File.ReadAllLines(WindFile("SampleA.wnd")))
+        Assert.Equal(24, Find(Of ComboBox)(windForm, "cboTimeZone").Items.Count)
     End Sub
 
     <Fact>
@@ -134,6 +139,16 @@ Public Class PopulationWindFileTests
         Find(Of TextBox)(windForm, "txtLatitude").Text = "-91"
         Assert.False(windForm.IsFormValid())
         Assert.Contains("Latitude must be from -90 to 90.", Find(Of RichTextBox)(windForm, "txtFormErrors").Text)
+    End Sub
+
+    <Fact>
+    Public Sub TextThatIsNotANumberCountsAsAnUnsavedEdit()
+        _parent.OpenPopulationFile(PopFile("SampleB.pop"))
+        _parent.OpenWindFile(WindFile("SampleB.wnd"))
+        For Each form In _parent.MdiChildren
+            Find(Of TextBox)(form, "txtLatitude").Text = "abc"
+            Assert.True(form.GetType.GetMethod("IsDirty", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(form, Nothing))
+        Next
     End Sub
 
     Private Shared Function ColumnValues(grid As DataGridView, column As String) As List(Of String)

@@ -74,6 +74,10 @@ Public Class StartTests
         Dim popFolder = Path.Combine(_folder, "Other Population Files")
         Using dialog As New Options
             dialog.Show()
+            ' An empty folder keeps the dialog open with its error.
+            Find(Of TextBox)(dialog, "txtPopFilesSource").Text = ""
+            Find(Of Button)(dialog, "btnOK").PerformClick()
+            Assert.False(dialog.IsDisposed)
             Find(Of TextBox)(dialog, "txtPopFilesSource").Text = popFolder
             Find(Of CheckBox)(dialog, "chkPopFilesSourceIncludeSubFolders").Checked = False
             Find(Of Button)(dialog, "btnOK").PerformClick()

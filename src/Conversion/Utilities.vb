@@ -574,7 +574,7 @@ Public Module Utilities
                     Dim innerT As Type = [Type].GetType(qualifiedName)
                     value = LGetListFromElement.MakeGenericMethod(New Type() {innerT}).Invoke(Nothing, New Object() {eProp})
                 Else
-                    value = Convert.ChangeType(eProp.Value, propType)
+                    value = Convert.ChangeType(eProp.Value, propType, Globalization.CultureInfo.InvariantCulture)
                     ' Strings are trimmed on read, so leading and trailing spaces do not survive a
                     ' round trip.
                     If TypeOf (value) Is String Then value = value.ToString.Trim

@@ -7,15 +7,15 @@ Partial Public Class AgriDatas
     End Sub
 
     ''' <summary>
-    ''' Reads upper-case column names. CDec parses with the current culture, so decimal separators
-    ''' must match it.
+    ''' Reads upper-case column names. Decimals are read with the invariant culture, as the file
+    ''' holds them.
     ''' </summary>
     Private Shared ReadOnly RecordFromElement As Func(Of XElement, AgriData) =
         Function(x) New AgriData With {
             .StateName = x.Element("STATE").Value,
             .StateAbbr = x.Element("STATE_AB").Value,
-            .BeefDensity = CDec(x.Element("BEEF_DEN").Value),
-            .MilkDensity = CDec(x.Element("MILK_DEN").Value),
-            .VegetationDensity = CDec(x.Element("VEG_DEN").Value)}
+            .BeefDensity = Decimal.Parse(x.Element("BEEF_DEN").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
+            .MilkDensity = Decimal.Parse(x.Element("MILK_DEN").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
+            .VegetationDensity = Decimal.Parse(x.Element("VEG_DEN").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture)}
 End Class
 End Namespace

@@ -12,15 +12,15 @@ Partial Public Class AgriSources
     Private Shared ReadOnly RecordFromElement As Func(Of XElement, AgriSource) =
         Function(x) New AgriSource With {
             .FoodSourceType = CType([Enum].Parse(GetType(Dataset3.DatasetFoodSourceType), x.Element("FoodSourceType").Value), Dataset3.DatasetFoodSourceType),
-            .VegetableFractionHomeProduced = CDec(x.Element("VegetableFractionHomeProduced").Value),
-            .VegetableFractionAssessmentArea = CDec(x.Element("VegetableFractionAssessmentArea").Value),
-            .VegetableFractionImported = CDec(x.Element("VegetableFractionImported").Value),
-            .MilkFractionHomeProduced = CDec(x.Element("MilkFractionHomeProduced").Value),
-            .MilkFractionAssessmentArea = CDec(x.Element("MilkFractionAssessmentArea").Value),
-            .MilkFractionImported = CDec(x.Element("MilkFractionImported").Value),
-            .MeatFractionHomeProduced = CDec(x.Element("MeatFractionHomeProduced").Value),
-            .MeatFractionAssessmentArea = CDec(x.Element("MeatFractionAssessmentArea").Value),
-            .MeatFractionImported = CDec(x.Element("MeatFractionImported").Value)}
+            .VegetableFractionHomeProduced = Decimal.Parse(x.Element("VegetableFractionHomeProduced").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
+            .VegetableFractionAssessmentArea = Decimal.Parse(x.Element("VegetableFractionAssessmentArea").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
+            .VegetableFractionImported = Decimal.Parse(x.Element("VegetableFractionImported").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
+            .MilkFractionHomeProduced = Decimal.Parse(x.Element("MilkFractionHomeProduced").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
+            .MilkFractionAssessmentArea = Decimal.Parse(x.Element("MilkFractionAssessmentArea").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
+            .MilkFractionImported = Decimal.Parse(x.Element("MilkFractionImported").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
+            .MeatFractionHomeProduced = Decimal.Parse(x.Element("MeatFractionHomeProduced").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
+            .MeatFractionAssessmentArea = Decimal.Parse(x.Element("MeatFractionAssessmentArea").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
+            .MeatFractionImported = Decimal.Parse(x.Element("MeatFractionImported").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture)}
 
     Public Overrides Function GetOne(ByVal recordId As String) As AgriSource
         ' Enum.Parse here is case-sensitive and throws ArgumentException for a name that is not a

@@ -35,13 +35,15 @@ Partial Public Class NuclideSizes
             Select New With {
                 .NuclideName = nuclideName,
                 .ChemicalForms =
-                    From g1 In allSizes
-                    Where g1.NuclideName = nuclideName
+                    From chemicalFormName In
+                        (From g1 In allSizes
+                         Where g1.NuclideName = nuclideName
+                         Select g1.ChemicalForm).Distinct()
                     Select New With {
-                        .ChemicalFormName = g1.ChemicalForm.ToString(),
+                        .ChemicalFormName = chemicalFormName.ToString(),
                         .Sizes =
                             From g2 In allSizes
-                            Where g2.NuclideName = nuclideName And g2.ChemicalForm = g1.ChemicalForm
+                            Where g2.NuclideName = nuclideName And g2.ChemicalForm = chemicalFormName
                             Select New With {.Size = g2.Size, .AllowedFms = g2.AllowedFms.Split(","c).ToList()}
                     }
             }

@@ -7,15 +7,15 @@ Partial Public Class AgriDatas
     End Sub
 
     ''' <summary>
-    ''' Same fields as the Data3 table, read under property-style element names. CDec parses with
-    ''' the current culture.
+    ''' Same fields as the Data3 table, read under property-style element names. Decimals are read
+    ''' with the invariant culture, as the file holds them.
     ''' </summary>
     Private Shared ReadOnly RecordFromElement As Func(Of XElement, AgriData) =
         Function(x) New AgriData With {
             .StateName = x.Element("StateName").Value,
             .StateAbbr = x.Element("StateAbbr").Value,
-            .BeefDensity = CDec(x.Element("BeefDensity").Value),
-            .MilkDensity = CDec(x.Element("MilkDensity").Value),
-            .VegetationDensity = CDec(x.Element("VegetationDensity").Value)}
+            .BeefDensity = Decimal.Parse(x.Element("BeefDensity").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
+            .MilkDensity = Decimal.Parse(x.Element("MilkDensity").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
+            .VegetationDensity = Decimal.Parse(x.Element("VegetationDensity").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture)}
 End Class
 End Namespace

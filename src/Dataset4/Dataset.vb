@@ -1010,7 +1010,7 @@ Public Class Dataset
             'remove the max rm value organ from the sum of the remainder organs
             'set the rm value to the difference divided by the sum of the non-max rm organ weightings
             Dim maxRmOrgan = (From i In organList Where i.IsRemainder And i.Coefficient = maxirwvalue).First
-            rmivalue -= maxRmOrgan.GetRegularWeightedResult
+            rmivalue -= maxRmOrgan.GetRemainderWeightedResult
             rmvsumv -= maxRmOrgan.RemainderWeighting
 
             rivalue = 0.5 * ((rmivalue / rmvsumv) + maxRmOrgan.Coefficient)
