@@ -7,7 +7,8 @@ Public Class Options
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Me.Cursor = Cursors.WaitCursor
         Try
-            ' Invalid folders keep the form open with their error icons.
+            ' Invalid folders keep the form open with their error icons. OK has no DialogResult of
+            ' its own, which would close the dialog before this runs.
             If AreOptionsValid() Then
                 SaveOptions()
                 Me.Close()

@@ -78,6 +78,7 @@ Public Class StartTests
             Find(Of TextBox)(dialog, "txtPopFilesSource").Text = ""
             Find(Of Button)(dialog, "btnOK").PerformClick()
             Assert.False(dialog.IsDisposed)
+            Assert.Equal(DialogResult.None, dialog.DialogResult)
             Find(Of TextBox)(dialog, "txtPopFilesSource").Text = popFolder
             Find(Of CheckBox)(dialog, "chkPopFilesSourceIncludeSubFolders").Checked = False
             Find(Of Button)(dialog, "btnOK").PerformClick()
