@@ -108,13 +108,13 @@ Partial Public Class DatasetEdit
         If FileName <> "" Then NewForm(FileName)
     End Sub
 
-	Private Sub RemoveNuclide(Optional suppressWarnings As Object = False)
+	Private Sub RemoveNuclide(Optional suppressWarnings As Boolean = False)
         ' A current row must exist; the cell values are read without a null check.
         Dim nuclideName As String = grdNuclides.CurrentRow.Cells("NuclideName").Value.ToString
         Dim chainId As Integer = grdNuclides.CurrentRow.Cells("ChainId").Value
 
 		Dim nuclideRows As List(Of DataGridViewRow) = New List(Of DataGridViewRow)
-		nuclideRows.add(grdNuclides.currentRow)
+		nuclideRows.Add(grdNuclides.CurrentRow)
 		If chainId > 0 Then
 			If Not suppressWarnings Then
 				Dim result As MsgBoxResult = MsgBox("Nuclide " & nuclideName &
@@ -146,7 +146,7 @@ Partial Public Class DatasetEdit
     End Sub
 
     Private Sub SetPopulationControls()
-        Dim isPopulationMode As Object = (cboRunType.SelectedItem = Dataset4.DatasetRunType.Population)
+        Dim isPopulationMode As Boolean = (cboRunType.SelectedItem = Dataset4.DatasetRunType.Population)
 
         pnlPopulationFile.Visible = isPopulationMode
         Call grdPopulationMidpoints.EnableDisableGrid(Not isPopulationMode)
@@ -205,7 +205,7 @@ Partial Public Class DatasetEdit
                 For i = 0 To 6
                     grdPlumes.SetGridColumnHeaderText(i, Chr(i + 65))
                 Next
-				If Equals(plumeType, DatasetPlumeType.None) Then
+				If plumeType = DatasetPlumeType.None Then
 					' With no plume rise, every cell is zeroed and the grid is locked.
 					grdPlumes.SetGridDefaultValues(0)
 					grdPlumes.EnableDisableGrid(False)
@@ -274,7 +274,7 @@ Partial Public Class DatasetEdit
         If cboMaxExposedDirection.SelectedIndex = 0 And cboMaxExposedMidpoint.SelectedIndex = 0 Then _
             chkAutoDetermineMaxExposed.Checked = True
 
-        setPopulationControls()
+        SetPopulationControls()
 
         cboWindFileName.DataSource = GetWindFiles(datasetFile.WindFileName, DatasetDirectory)
 		cboWindFileName.SelectedItem = If(String.IsNullOrWhiteSpace(datasetFile.WindFileName),
@@ -341,19 +341,19 @@ Partial Public Class DatasetEdit
     End Sub
 
     Private Sub SetNuclidesGridPostUpdateControls()
-        Dim I As Integer = grdNuclides.Rows.Count
-        lblNuclideCount.Text = CStr(I)
+        Dim nuclideCount As Integer = grdNuclides.Rows.Count
+        lblNuclideCount.Text = CStr(nuclideCount)
 
-        Dim chainId As Integer = -1
+        Dim maxChain As Integer = -1
         ' The "max" entry is passed on as -1; any other entry is taken as a numeric chain length.
-        If (cboChainLength.SelectedItem <> "max") Then chainId = CInt(cboChainLength.SelectedItem)
-        lblDecayChainCount.Text = CStr(GetDataset().GetDecayedNuclideListCount(chainId))
+        If (cboChainLength.SelectedItem <> "max") Then maxChain = CInt(cboChainLength.SelectedItem)
+        lblDecayChainCount.Text = CStr(GetDataset().GetDecayedNuclideListCount(maxChain))
 
         Dim currentNuclides As List(Of Nuclide) = GetNuclidesFromGrid()
         Dim radonCount As Integer = currentNuclides.Where(Function(x) x.Name.ToLower = "rn-222").Count
         ' Radon-only is allowed only when the grid holds exactly one row and that row is Rn-222,
         ' compared without regard to case.
-        chkIsRadonOnly.Enabled = (radonCount = 1) And (I = 1)
+        chkIsRadonOnly.Enabled = (radonCount = 1) And (nuclideCount = 1)
         ' Unchecking here means adding a second nuclide always clears radon-only.
         If chkIsRadonOnly.Enabled = False Then chkIsRadonOnly.Checked = False
     End Sub
@@ -409,7 +409,7 @@ Partial Public Class DatasetEdit
             ' Every matching row is visited, so the last match becomes the current cell.
             If row.Cells("NuclideName").Value = name And row.Cells("ChainId").Value = chainId Then
                 grdNuclides.FirstDisplayedScrollingRowIndex = row.Index
-                grdNuclides.CurrentCell = row.Cells(1)
+                grdNuclides.CurrentCell = row.Cells("NuclideName")
             End If
         Next
     End Sub

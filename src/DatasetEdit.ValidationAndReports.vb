@@ -7,9 +7,6 @@ Partial Public Class DatasetEdit
     Inherits System.Windows.Forms.Form
     Implements IFileNameForm
 
-    'The original dataset with which all future changes
-    'will be compared against
-
     ''' <summary>
     ''' Checks cross-field rules and, as a side effect, writes default values into empty inputs.
     ''' Every check runs, so all errors are listed rather than only the first.
@@ -92,9 +89,9 @@ Partial Public Class DatasetEdit
         For Each row As DataGridViewRow In grdPlumes.Rows
             For Each cell As DataGridViewCell In row.Cells
                 Dim propName As String = "Plume"
-                ' Plume type item 0 takes the buoyant default; other types use the general plume
+                ' A buoyant plume takes the buoyant default; other types use the general plume
                 ' default.
-                If CInt(cboPlumeType.SelectedItem) = 0 Then
+                If CInt(cboPlumeType.SelectedItem) = DatasetPlumeType.Buoyant Then
                     propName = "PlumeTypeBuoyant.DefaultValue"
                 End If
                 SetDefaultIfEmpty(cell, propName)
@@ -128,14 +125,14 @@ Partial Public Class DatasetEdit
 
     Private Sub CheckIfDatasetChanged(ByVal dataset As Dataset)
         ' An empty string from GetChanges means no difference from the original dataset.
-        Dim sb As String = dataset.GetChanges(_sourceDataset)
+        Dim changes As String = dataset.GetChanges(_sourceDataset)
         ' The caption is reset before the asterisk is added, so repeated validation never stacks
         ' asterisks.
         SetFormCaption()
-        If sb <> "" Then
+        If changes <> "" Then
             Me.Text &= "*"
         End If
-        txtFormChanges.Text = "CHANGES" & Environment.NewLine & sb
+        txtFormChanges.Text = "CHANGES" & Environment.NewLine & changes
     End Sub
 
 
@@ -172,7 +169,7 @@ Partial Public Class DatasetEdit
 
         If ruleViolations.Count > 0 Then
             ' Modify population file message to show actual value rather than "null"
-            If CInt(cboRunType.SelectedItem) = 1 And cboPopulationFileName.SelectedValue = Nothing Then
+            If CInt(cboRunType.SelectedItem) = DatasetRunType.Population And cboPopulationFileName.SelectedValue = Nothing Then
                 Dim oldMsg = errorProvider.GetError(cboPopulationFileName)
                 Dim newMsg = oldMsg & ". Original value: " & _sourceDataset.PopulationFileName
                 sb.Replace(oldMsg, newMsg)

@@ -26,6 +26,8 @@ Partial Public Class DatasetEdit
     'Used to disable field checking events during form initialization.
     Private _initializingForm As Boolean
 
+    'The original dataset with which all future changes
+    'will be compared against
     Private _sourceDataset As Dataset4.Dataset
 
     ''' <summary>
@@ -86,7 +88,7 @@ Partial Public Class DatasetEdit
 
     Private Sub NewForm(ByVal fileName As String)
         If String.IsNullOrWhiteSpace(fileName) Then Throw New Exception("File name cannot be empty.")
-        _FileName = fileName
+        Me.FileName = fileName
         Dim dataset As Dataset4.Dataset
         Try
             dataset = New Dataset4.Dataset(ReadTextFile(fileName))
@@ -100,8 +102,8 @@ Partial Public Class DatasetEdit
         ' Validation stays off while the controls are filled; their handlers run meanwhile.
         _initializingForm = True
         ' Unsaved datasets take the name "Dataset" until they are saved under a real name.
-        If fileState <> IFileNameForm.FileState.IsNotNew Then _FileName = "Dataset"
-        _IsNew = fileState <> IFileNameForm.FileState.IsNotNew
+        If fileState <> IFileNameForm.FileState.IsNotNew Then FileName = "Dataset"
+        IsNew = fileState <> IFileNameForm.FileState.IsNotNew
         ' The dataset is the baseline while the controls are filled, so the value without a
         ' control (the file name prefix) comes from it.
         _sourceDataset = dataset

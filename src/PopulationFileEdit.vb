@@ -27,7 +27,7 @@ Public Class PopulationFileEdit
 
     Private Sub NewForm(ByVal fileName As String)
         If String.IsNullOrWhiteSpace(fileName) Then Throw New Exception("File name cannot be empty.")
-        _FileName = fileName
+        Me.FileName = fileName
         Dim popFile As New Dataset4.PopulationFile
         Try
             popFile.Load(ReadTextFile(fileName), fileName)
@@ -43,8 +43,8 @@ Public Class PopulationFileEdit
         ' makes IsFormValid return at once until every control is filled.
         _initializingForm = True
         ' Unsaved files take the name "PopulationFile" until they are saved under a real name.
-        If fileState <> IFileNameForm.FileState.IsNotNew Then _FileName = "PopulationFile"
-        _IsNew = fileState <> IFileNameForm.FileState.IsNotNew
+        If fileState <> IFileNameForm.FileState.IsNotNew Then FileName = "PopulationFile"
+        IsNew = fileState <> IFileNameForm.FileState.IsNotNew
         InitializeForm()
         SetPropertyControls()
         SetControlsFromFile(popFile)
@@ -81,7 +81,7 @@ Public Class PopulationFileEdit
     End Sub
 
     ''' <summary>Returns list of direction values for specified column of grid.</summary>
-    Private Function GetDirectionValues(ByVal column As Integer) As List(Of [Decimal])
+    Private Function GetDirectionValues(ByVal column As Integer) As List(Of Decimal)
         GetDirectionValues = New List(Of Decimal)
 
         ' Returns one value per direction row for the given distance column.
@@ -146,8 +146,8 @@ Public Class PopulationFileEdit
     ''' history the box counts as unchanged, so its Validating handler does nothing.
     ''' </summary>
     Private Function TextBoxValueChanged(ByRef tbox As TextBox) As Boolean
-        Dim OriginalText = Nothing
-        Dim CurrentText = Nothing
+        Dim OriginalText As String
+        Dim CurrentText As String
         With tbox
             CurrentText = .Text
             If .CanUndo Then
@@ -188,7 +188,7 @@ Public Class PopulationFileEdit
     ''' <summary>Returns distance values greater than 0 as model objects</summary>
     Private Function GetDistances(ByRef popFile As Dataset4.PopulationFile) As List(Of Dataset4.PopulationDistance)
         GetDistances = New List(Of Dataset4.PopulationDistance)
-        Dim DistanceValue As [Decimal]
+        Dim DistanceValue As Decimal
 
         For row As Integer = 0 To grdPopulationDistances.Rows.Count - 1
             Dim gridrow As DataGridViewRow = grdPopulationDistances.Rows(row)
@@ -242,8 +242,7 @@ Public Class PopulationFileEdit
 
     ''' <summary>Sets control characteristics and event handlers at opening.</summary>
     Private Sub InitializeForm()
-        Dim allcontrols As List(Of Control) = GetControls(CType(Me, Control))
-        Dim txtBox As New TextBox
+        Dim allcontrols As List(Of Control) = GetControls(Me)
 
         For Each ctrl As Control In allcontrols
             ' Do not use an event handler to validate this control
@@ -327,14 +326,14 @@ Public Class PopulationFileEdit
         ' go to row 0, 5-9 to row 1, 10-14 to row 2 and 15-19 to row 3. For example, position 12
         ' lands in row 2, column 2. A zero left between distances is dropped on save, so later
         ' distances shift left on reload.
-        For row As Integer = 0 To popFile.Distances.Count - 1
+        For distanceIndex As Integer = 0 To popFile.Distances.Count - 1
             Dim rowIndex As Integer = 0
-            If row < 20 Then rowIndex = 3
-            If row < 15 Then rowIndex = 2
-            If row < 10 Then rowIndex = 1
-            If row < 5 Then rowIndex = 0
-            Dim colIndex As Integer = row Mod 5
-            SetGridCellValue(grdPopulationDistances, rowIndex, colIndex, popFile.Distances(row).Value)
+            If distanceIndex < 20 Then rowIndex = 3
+            If distanceIndex < 15 Then rowIndex = 2
+            If distanceIndex < 10 Then rowIndex = 1
+            If distanceIndex < 5 Then rowIndex = 0
+            Dim colIndex As Integer = distanceIndex Mod 5
+            SetGridCellValue(grdPopulationDistances, rowIndex, colIndex, popFile.Distances(distanceIndex).Value)
         Next
         SetMidpointsAndDistanceColumns(popFile)
 
@@ -345,21 +344,21 @@ Public Class PopulationFileEdit
     ''' <summary>Uses Distances grid to set values in Midpoints grid and column headers in DirectionValues grid.</summary>
     Private Sub SetMidpointsAndDistanceColumns(ByVal popFile As Dataset4.PopulationFile)
         Dim rowIndex As Integer
-        For row As Integer = 0 To 19
+        For distanceIndex As Integer = 0 To 19
             rowIndex = 0
-            If row < 20 Then rowIndex = 3
-            If row < 15 Then rowIndex = 2
-            If row < 10 Then rowIndex = 1
-            If row < 5 Then rowIndex = 0
-            Dim colIndex As Integer = row Mod 5
+            If distanceIndex < 20 Then rowIndex = 3
+            If distanceIndex < 15 Then rowIndex = 2
+            If distanceIndex < 10 Then rowIndex = 1
+            If distanceIndex < 5 Then rowIndex = 0
+            Dim colIndex As Integer = distanceIndex Mod 5
             Dim popDistance As Dataset4.PopulationDistance
-            Dim midpoint As [Decimal] = 0
-            Dim distance As [Decimal] = 0
+            Dim midpoint As Decimal = 0
+            Dim distance As Decimal = 0
             ' The list holds fewer than 20 distances, so reading past its end throws. The empty
             ' Catch leaves the midpoint and distance at 0, which also hides that Direction Values
             ' column.
             Try
-                popDistance = popFile.Distances(row)
+                popDistance = popFile.Distances(distanceIndex)
                 midpoint = popDistance.Midpoint
                 distance = popDistance.Value
             Catch
@@ -367,8 +366,8 @@ Public Class PopulationFileEdit
             SetGridCellValue(grdPopulationMidpoints, rowIndex, colIndex, midpoint)
             ' Each Direction Values column header shows the distance at the same index, and
             ' zero-distance columns are hidden.
-            grdDirectionValues.Columns(row).HeaderText = CStr(distance)
-            grdDirectionValues.Columns(row).Visible = (distance > 0)
+            grdDirectionValues.Columns(distanceIndex).HeaderText = CStr(distance)
+            grdDirectionValues.Columns(distanceIndex).Visible = (distance > 0)
         Next
         lblNrads.Text = popFile.Distances.Count
     End Sub
@@ -385,11 +384,11 @@ Public Class PopulationFileEdit
         SetGridDefaultValues(grdDirectionValues, 0)
 
         ' The 16 rows are indexed by PopulationDirection values 0 to 15.
-        For dirRow As Dataset4.PopulationDirection = 0 To 15
+        For dirRow As Dataset4.PopulationDirection = Dataset4.PopulationDirection.N To Dataset4.PopulationDirection.NNE
             Dim row As DataGridViewRow = grdDirectionValues.Rows(dirRow)
             For distColumn As Int32 = 0 To popFile.Distances.Count - 1
                 Dim popDistance As Dataset4.PopulationDistance = popFile.Distances(distColumn)
-                grdDirectionValues.Rows(dirRow).Cells(distColumn).Value = popDistance.DirectionValues(dirRow)
+                row.Cells(distColumn).Value = popDistance.DirectionValues(dirRow)
             Next
         Next
         grdDirectionValues.AutoResizeColumns()

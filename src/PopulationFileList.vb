@@ -53,13 +53,13 @@ Public Class PopulationFileList
 
     Private Sub SortGrid(ByVal colIndex As Integer, Optional ByVal sortDir As SortOrder = Windows.Forms.SortOrder.None)
 
-        Dim row As DataGridViewColumn = grdPopFileList.Columns(colIndex)
-        Dim propertyName As String = row.DataPropertyName
+        Dim col As DataGridViewColumn = grdPopFileList.Columns(colIndex)
+        Dim propertyName As String = col.DataPropertyName
 
         ' A header click passes no direction. Clicking the column already sorted flips ascending
         ' to descending and back; any other column starts ascending.
-        If row.Equals(_sortedColumn) And sortDir = Windows.Forms.SortOrder.None Then
-            If row.HeaderCell.SortGlyphDirection = Windows.Forms.SortOrder.Ascending Then
+        If col.Equals(_sortedColumn) And sortDir = Windows.Forms.SortOrder.None Then
+            If col.HeaderCell.SortGlyphDirection = Windows.Forms.SortOrder.Ascending Then
                 sortDir = Windows.Forms.SortOrder.Descending
             Else
                 sortDir = Windows.Forms.SortOrder.Ascending
@@ -98,8 +98,8 @@ Public Class PopulationFileList
         ' The header glyph is where the current direction is kept. The next header click and the
         ' next refresh read it back. The column sorted before loses its glyph.
         _sortedColumn.HeaderCell.SortGlyphDirection = Windows.Forms.SortOrder.None
-        row.HeaderCell.SortGlyphDirection = sortDir
-        _sortedColumn = row
+        col.HeaderCell.SortGlyphDirection = sortDir
+        _sortedColumn = col
 
     End Sub
 

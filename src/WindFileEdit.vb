@@ -61,7 +61,6 @@ Public Class WindFileEdit
     Private Sub StringTextBoxes_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
         Dim tbox As TextBox = CType(sender, TextBox)
         Dim valueChanged As Boolean = TextBoxValueChanged(tbox)
-        sender = tbox
         'if text value hasn't changed don't bother validating
         If Not valueChanged Then Return
         IsFormValid()
@@ -69,7 +68,6 @@ Public Class WindFileEdit
     Private Sub NumericTextBoxes_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
         Dim tbox As TextBox = CType(sender, TextBox)
         Dim valueChanged As Boolean = TextBoxValueChanged(tbox)
-        sender = tbox
         If Not valueChanged Then Return
         ' This clears earlier messages, so a rejected value shows only its own error. On success
         ' IsFormValid clears and rebuilds the full lists.
@@ -77,18 +75,15 @@ Public Class WindFileEdit
         ' Cancelling keeps focus in the box until it holds a number or nothing. An empty box is
         ' accepted here and filled with the default later by AreControlsValid.
         e.Cancel = Not IsNumericTextBoxValid(tbox)
-        sender = tbox
         If e.Cancel = True Then Return 'if there is an invalid value, don't bother calling more tests
         IsFormValid()
     End Sub
     Private Sub IntegerTextBoxes_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
         Dim tbox As TextBox = CType(sender, TextBox)
         Dim valueChanged As Boolean = TextBoxValueChanged(tbox)
-        sender = tbox
         If Not valueChanged Then Return
         ClearMessages()
         e.Cancel = Not IsIntegerTextBoxValid(tbox)
-        sender = tbox
         If e.Cancel = True Then Return 'if there is an invalid value, don't bother calling more tests
         IsFormValid()
     End Sub
@@ -104,8 +99,8 @@ Public Class WindFileEdit
     ''' counts as unchanged.
     ''' </summary>
     Private Function TextBoxValueChanged(ByRef tbox As TextBox) As Boolean
-        Dim firstUndoText As Object = Nothing
-        Dim beforeUndoValue As Object = Nothing
+        Dim firstUndoText As String
+        Dim beforeUndoValue As String
         With tbox
             beforeUndoValue = .Text
             If .CanUndo Then
@@ -187,12 +182,12 @@ Public Class WindFileEdit
         ' bound and the controls are filled. Those steps raise SelectedIndexChanged before
         ' _sourceWindFile is set.
         _initializingForm = True
-        ' Any nonzero state counts as new: the placeholder name replaces the file name, and IsNew
-        ' becomes True. Only the zero state keeps the name of a loaded file.
-        If fileState <> 0 Then
+        ' Any state but IsNotNew counts as new: the placeholder name replaces the file name, and
+        ' IsNew becomes True. Only IsNotNew keeps the name of a loaded file.
+        If fileState <> IFileNameForm.FileState.IsNotNew Then
             Me.FileName = "WindFile"
         End If
-        Me.IsNew = CBool(fileState)
+        Me.IsNew = fileState <> IFileNameForm.FileState.IsNotNew
         Me.InitializeForm()
         Me.SetPropertyControls()
         Me.SetControlsFromFile(sourceFile)
@@ -241,7 +236,6 @@ Public Class WindFileEdit
     Private Sub InitializeForm()
         'Deal with text box behaviors issues
         Dim formControls As List(Of Control) = General.GetControls(Me)
-        Dim tb As New TextBox
         For Each ctrl As Control In formControls
             ' Tag is Nothing on untagged controls, so ToString throws. The empty Catch lets those
             ' controls fall through and get handlers like any other.
@@ -260,9 +254,7 @@ Public Class WindFileEdit
                 ' The TextBox tag picks the handler: "numeric", "integer", or anything else, which
                 ' is checked as a plain string.
                 Case TypeOf ctrl Is TextBox
-                    Dim ttag As Object = If(ctrl.Tag, "")
-                    ttag = ttag.ToString.ToLower
-                    Select Case ttag
+                    Select Case If(ctrl.Tag, "").ToString.ToLower
                         Case "numeric"
                             RemoveHandler CType(ctrl, TextBox).Validating, AddressOf NumericTextBoxes_Validating
                             AddHandler CType(ctrl, TextBox).Validating, AddressOf NumericTextBoxes_Validating
@@ -337,21 +329,20 @@ Public Class WindFileEdit
         Me.txtFormErrors.Text &= errMessage & Environment.NewLine
     End Sub
     Private Function AreControlsValid() As Boolean
-        Dim returnedValue As Boolean = True
         If _initializingForm = True Then Return True
         ' AreControlsValid always returns True. Its work is the side effect of filling empty
         ' numeric boxes with the WindFile defaults.
         SetDefaultIfEmpty(Me.txtLatitude)
         SetDefaultIfEmpty(Me.txtLongitude)
         SetDefaultIfEmpty(Me.txtAveragePeriodTemperature)
-        Return returnedValue
+        Return True
     End Function
     Private Sub CheckIfFileChanged(ByVal currentFile As Cap88Pc.Dataset4.WindFile)
-        Dim response As String = currentFile.GetChanges(_sourceWindFile)
+        Dim changes As String = currentFile.GetChanges(_sourceWindFile)
         Me.SetFormCaption()
         ' The caption ends in "*" while the controls differ from the baseline.
-        If response <> "" Then Me.Text &= "*"
-        Me.txtFormChanges.Text &= response
+        If changes <> "" Then Me.Text &= "*"
+        Me.txtFormChanges.Text &= changes
     End Sub
     Private Sub ClearMessages()
         Me.errorProvider.Clear()
@@ -361,9 +352,9 @@ Public Class WindFileEdit
     Private Function IsFileValid() As Boolean
         Dim sb As New System.Text.StringBuilder(1024)
         Dim currentFile As Cap88Pc.Dataset4.WindFile = Me.GetWindFile
-        Dim response As List(Of RuleViolation) = currentFile.GetRuleViolations
+        Dim violations As List(Of RuleViolation) = currentFile.GetRuleViolations
         Dim ctrl As Control
-        For Each rv As RuleViolation In response
+        For Each rv As RuleViolation In violations
             ' A violation with no mapped control gets no icon but is still listed in the errors
             ' pane.
             ctrl = _propertyControls.GetControl(rv.PropertyName)
@@ -378,14 +369,14 @@ Public Class WindFileEdit
         Me.CheckIfFileChanged(currentFile)
         Me.AddFormError(sb.ToString)
         ' True only when the file has no rule violations.
-        Return (response.Count = 0)
+        Return (violations.Count = 0)
     End Function
     Private Function IsDirty() As Boolean
         ' Text that does not convert, such as letters left in a numeric box, is an unsaved edit.
         Try
-            Dim response As String = Me.GetWindFile.GetChanges(_sourceWindFile)
+            Dim changes As String = Me.GetWindFile.GetChanges(_sourceWindFile)
             ' Change text that is only whitespace counts as no change.
-            Return (response.Trim <> "")
+            Return (changes.Trim <> "")
         Catch ex As InvalidCastException
             Return True
         End Try

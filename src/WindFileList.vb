@@ -114,7 +114,6 @@ Public Class WindFileList
 
     Private Sub grdWindFileList_ColumnHeaderMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles grdWindFileList.ColumnHeaderMouseClick
         SortGrid(e.ColumnIndex)
-        Return
     End Sub
 
     Private Sub grdWindFileList_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles grdWindFileList.CellDoubleClick
