@@ -15,8 +15,8 @@ Public Class CompareFiles
         ' Add any initialization after the InitializeComponent() call.
         Me.Text &= " " & filePath
         ' Carriage returns are removed so that CRLF and LF texts compare by their lines only.
-        _originalLines = originalText.Replace(Chr(13), "").Split(Chr(10))
-        _newLines = newText.Replace(Chr(13), "").Split(Chr(10))
+        _originalLines = originalText.Replace(ControlChars.Cr, "").Split(ControlChars.Lf)
+        _newLines = newText.Replace(ControlChars.Cr, "").Split(ControlChars.Lf)
         txtOriginal.Text = String.Join(vbLf, _originalLines)
         txtNew.Text = String.Join(vbLf, _newLines)
 

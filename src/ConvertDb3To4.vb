@@ -7,7 +7,7 @@ Public Class ConvertDb3To4
         ' Add any initialization after the InitializeComponent() call.
 
     End Sub
-    Private Sub btnV3Source_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnV4Destination.Click
+    Private Sub btnV4Destination_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnV4Destination.Click
         ' The text box is found by renaming "btn" to "txt". Single throws unless exactly one
         ' control has that name, so both names must stay paired.
         Dim newName = DirectCast(sender, Button).Name.Replace("btn", "txt")

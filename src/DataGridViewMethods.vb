@@ -277,7 +277,7 @@ Public Module DataGridViewMethods
         ' and the rest to False.
         If count < 0 Then Throw New Exception("Column count must be greater than or equal to zero.")
         For i = 0 To grid.Columns.Count - 1
-            grid.Columns(i).Visible = If(i < count, True, False)
+            grid.Columns(i).Visible = i < count
         Next
     End Sub
 

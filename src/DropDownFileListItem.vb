@@ -10,13 +10,13 @@ Public Class DropDownFileListItem
 
     Public ReadOnly Property DisplayName As String
         Get
-            Dim myIddd = If(IsInDatasetFolder, "*", " ")
+            Dim marker = If(IsInDatasetFolder, "*", " ")
             ' A non-standard folder marker "!" takes precedence over the dataset marker "*" when
             ' both flags are set.
-            myIddd = If(IsInNonStandardFolder, "!", myIddd)
+            marker = If(IsInNonStandardFolder, "!", marker)
             ' The name is cut to 19 characters and padded to 20, so the marker always lands in the
             ' 21st column. For example, "abc" becomes "abc" plus 17 spaces, then the marker.
-            Return CutRight(System.IO.Path.GetFileNameWithoutExtension(FileName), 20) & myIddd &
+            Return CutRight(System.IO.Path.GetFileNameWithoutExtension(FileName), 20) & marker &
                 "  " & ExtendedInformation
         End Get
     End Property

@@ -46,7 +46,7 @@ Public Module Extensions
         ' Takes the final Char. The input is non-empty here, so a character always exists.
         s = s.LastOrDefault
         If s Is Nothing Then s = ""
-        Return s.ToString
+        Return s
     End Function
     ''' <summary>
     ''' Assuming a 'Name=Value' pair from CAP88 Ui, return Value

@@ -358,8 +358,7 @@ Public Class MDIParent
         Try
             Me.Cursor = Cursors.WaitCursor
             Dim newForm As New DatasetEdit
-            Dim newFileName As String = GetNewFilename(newForm.FileName)
-            newForm.FileName = newFileName
+            newForm.FileName = GetNewFilename(newForm.FileName)
             ' The caption is set after FileName so it shows the numbered name.
             newForm.SetFormCaption()
             newForm.Tag = System.Guid.NewGuid.ToString()
@@ -380,8 +379,7 @@ Public Class MDIParent
         Try
             Me.Cursor = Cursors.WaitCursor
             Dim newForm As New PopulationFileEdit
-            Dim newFileName As String = GetNewFilename(newForm.FileName)
-            newForm.FileName = newFileName
+            newForm.FileName = GetNewFilename(newForm.FileName)
             newForm.SetFormCaption()
             newForm.Tag = System.Guid.NewGuid.ToString()
             newForm.MdiParent = Me
@@ -676,9 +674,9 @@ Public Class MDIParent
         Dim frmPopulationFile As PopulationFileEdit = Nothing
         Try
 
-            Dim passFormIsNothing As PopulationFileEdit = Nothing
+            Dim ignoreForm As PopulationFileEdit = Nothing
             ' A Nothing ignoreForm means no open form is skipped during the search.
-            If Not Me.IsFileNameFormAlreadyOpen(fileName, frmPopulationFile, passFormIsNothing) Then
+            If Not Me.IsFileNameFormAlreadyOpen(fileName, frmPopulationFile, ignoreForm) Then
                 frmPopulationFile = New PopulationFileEdit(fileName)
                 frmPopulationFile.Tag = System.Guid.NewGuid.ToString()
                 Me.AddFormToMenu(frmPopulationFile.Tag, IO.Path.GetFileName(fileName))

@@ -66,16 +66,16 @@ Public Class UpgradeV4Db
         Next
 
         RemoveTree("ShapedNuclide", oDoc4)
-        Dim ekm4Shaped = oDoc4.Descendants("ElementSpecialForms").First()
-        Utilities.SetAfterXElementFromList(ekm4Shaped, ShapedNucs.GetAll(), "ShapedNuclide")
+        Dim sibling = oDoc4.Descendants("ElementSpecialForms").First()
+        Utilities.SetAfterXElementFromList(sibling, ShapedNucs.GetAll(), "ShapedNuclide")
 
         RemoveChildNodes("NuclideVaporGasType", oDoc4)
         Dim oSpecsNew As New ElementSpecialFormsCollection(sIngest, sInhale, sVapors, "4.1")
         ' Resequences against the new index file, not the old database's index.
         oSpecsNew.resequenceInhalation(nucNdxNew)
         RemoveTree("ElementSpecialForms", oDoc4)
-        ekm4Shaped = oDoc4.Descendants("NuclideVaporGasType").First()
-        Utilities.SetAfterXElementFromList(ekm4Shaped, oSpecsNew.GetAll(), "ElementSpecialForms")
+        sibling = oDoc4.Descendants("NuclideVaporGasType").First()
+        Utilities.SetAfterXElementFromList(sibling, oSpecsNew.GetAll(), "ElementSpecialForms")
 
 
         LogText("Saving as: " & sNewFile)

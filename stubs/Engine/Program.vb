@@ -102,7 +102,7 @@ Module Program
         s.AppendLine("Population age: " & Text(16))
         s.AppendLine("Build-up time (years): " & Text(17))
         s.AppendLine("Max exposed direction, midpoint: " & Text(19) & ", " & Text(20))
-        s.Append(Chr(12))
+        s.Append(ControlChars.FormFeed)
         s.AppendLine("RELEASED NUCLIDES")
         s.AppendLine(String.Format("{0,-8}{1,-10}{2,-40}{3,-6}{4,10}", "Chain", "Nuclide", "Chemical form", "Type", "Size"))
         For n = 1 To NuclideCount
@@ -128,7 +128,7 @@ Module Program
         s.AppendLine("Vegetable cultivated land fraction: " & Text(41))
         s.AppendLine("Decay step: " & Text(42) & "  Chain length: " & Text(43) & "  Radon only: " & Text(44))
         s.AppendLine("Midpoints (m): " & String.Join(" ", Columns(21, 20).Where(Function(m) Val(m) <> 0)))
-        s.Append(Chr(12))
+        s.Append(ControlChars.FormFeed)
         s.Append(Listing("Population file " & Text(15), If(Text(15) = "", New String() {}, NamedFileLines(15))))
         Return s.ToString()
     End Function
@@ -139,7 +139,7 @@ Module Program
         s.AppendLine("Annual ambient temperature (C): " & Text(25))
         s.AppendLine("Lid height (m): " & Text(26))
         s.AppendLine("Absolute humidity (g/m3): " & Text(27))
-        s.Append(Chr(12))
+        s.Append(ControlChars.FormFeed)
         s.Append(Listing("Wind file " & Text(23), NamedFileLines(23)))
         Return s.ToString()
     End Function
@@ -191,7 +191,7 @@ Module Program
         s.AppendLine("Plume type: " & Named(Text(32), "Buoyant", "Momentum", "Fixed", "None") & "  Values: " & String.Join(" ", Columns(33, 7)))
         s.AppendLine("Lid height (m): " & Text(26))
         s.AppendLine("Distance (m): " & String.Join(" ", Columns(21, 20).Where(Function(m) Val(m) <> 0)))
-        s.Append(Chr(12))
+        s.Append(ControlChars.FormFeed)
         s.Append(Listing("Wind file " & Text(23), NamedFileLines(23)))
         Return s.ToString()
     End Function
