@@ -359,10 +359,10 @@ Public Module Utilities
 
                     ' Fms is compared as text and must exactly match an InhalationType string from
                     ' the database.
-                    Dim dt As String = nuclide3.Fms.ToString
+                    Dim v3InhalationType As String = nuclide3.Fms.ToString
 
-                    If allowedInhalationTypeStrings.Contains(dt) Then
-                        nuclide4.InhalationType = dt
+                    If allowedInhalationTypeStrings.Contains(v3InhalationType) Then
+                        nuclide4.InhalationType = v3InhalationType
                     Else
                         ' When the v3 inhalation type is not allowed, polonium takes the default
                         ' type for its form and methyl iodide takes "V". Every other mismatch
@@ -372,7 +372,7 @@ Public Module Utilities
                         ElseIf nuclide4.ElementName = "I" And nuclide4.ChemicalForm = "Methyl Iodide (CH3I)" Then
                             nuclide4.InhalationType = "V"
                         Else
-                            Throw New Exception(nuclide4.Name & " " & nuclide4.ChemicalForm & " Inhalation Type " & dt & " not allowed")
+                            Throw New Exception(nuclide4.Name & " " & nuclide4.ChemicalForm & " Inhalation Type " & v3InhalationType & " not allowed")
                         End If
                     End If
 
@@ -385,7 +385,7 @@ Public Module Utilities
 
                     ' The size must exactly equal one of the allowed decimal sizes for the chosen
                     ' form and type.
-                    Dim s4 As Decimal = CDec(nuclide3.Size)
+                    Dim s4 As Decimal = nuclide3.Size
 
                     If allowedSizes.Contains(s4) Then
                         nuclide4.Size = s4
@@ -462,9 +462,7 @@ Public Module Utilities
             Dim eCollection As New System.Xml.Linq.XElement(collectionName, New XAttribute("Type", list.GetType.FullName))
             root.Add(eCollection)
 
-            Dim IE As IEnumerable = DirectCast(list, IEnumerable)
-
-            For Each item In IE
+            For Each item In DirectCast(list, IEnumerable)
 
                 Dim eRecord As New XElement("Record")
                 eCollection.Add(eRecord)
@@ -512,9 +510,7 @@ Public Module Utilities
             Dim eCollection As New System.Xml.Linq.XElement(collectionName, New XAttribute("Type", list.GetType.FullName))
             sibling.AddAfterSelf(eCollection)
 
-            Dim IE As IEnumerable = DirectCast(list, IEnumerable)
-
-            For Each item In IE
+            For Each item In DirectCast(list, IEnumerable)
 
                 Dim eRecord As New XElement("Record")
                 eCollection.Add(eRecord)
@@ -555,7 +551,7 @@ Public Module Utilities
                 ' Type.GetType with a name that has no assembly part only finds types in the
                 ' calling assembly or mscorlib. Any other type gives Nothing here, and the next
                 ' line then throws.
-                Dim propType As Type = [Type].GetType(eProp.Attribute(XName.Get("Type")).Value)
+                Dim propType As Type = Type.GetType(eProp.Attribute(XName.Get("Type")).Value)
                 Dim name As String = eProp.Name.LocalName
                 Dim value As Object
                 If propType.IsEnum Then
@@ -565,14 +561,14 @@ Public Module Utilities
                     ' GetMethod looks the method up by name alone, so it works only while
                     ' GetListFromElement has a single overload. A second overload makes this
                     ' lookup throw AmbiguousMatchException.
-                    Dim LGetListFromElement As Reflection.MethodInfo = GetType(Utilities).GetMethod("GetListFromElement")
+                    Dim getListFromElementMethod As Reflection.MethodInfo = GetType(Utilities).GetMethod("GetListFromElement")
                     ' The element type is cut out of the assembly-qualified list name. For
                     ' example, "System.Collections.Generic.List`1[[Ns.Foo, Asm, ...]], mscorlib,
                     ' ..." becomes "Ns.Foo", ending at the first comma.
                     Dim qualifiedName As String = propType.AssemblyQualifiedName.Replace("System.Collections.Generic.List`1[[", "")
                     qualifiedName = qualifiedName.Substring(0, qualifiedName.IndexOf(","))
-                    Dim innerT As Type = [Type].GetType(qualifiedName)
-                    value = LGetListFromElement.MakeGenericMethod(New Type() {innerT}).Invoke(Nothing, New Object() {eProp})
+                    Dim innerT As Type = Type.GetType(qualifiedName)
+                    value = getListFromElementMethod.MakeGenericMethod(New Type() {innerT}).Invoke(Nothing, New Object() {eProp})
                 Else
                     value = Convert.ChangeType(eProp.Value, propType, Globalization.CultureInfo.InvariantCulture)
                     ' Strings are trimmed on read, so leading and trailing spaces do not survive a

@@ -15,7 +15,7 @@ Partial Public Class NuclidePointers
     Private Shared ReadOnly RecordFromElement As Func(Of XElement, NuclidePointer) =
         Function(x) New NuclidePointer With {
             .NuclideName = x.Element("NUCLIDE").Value,
-            .Solubility = Extensions.ToBoolean(x.Element("SOLUBILITY").Value),
+            .Solubility = x.Element("SOLUBILITY").Value.ToBoolean,
             .Element = CInt(x.Element("ELEMENT").Value),
             .NucRec = CInt(x.Element("NUC_REC").Value),
             .BitFlag = CInt(x.Element("BIT_FLAG").Value),

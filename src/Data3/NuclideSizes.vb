@@ -36,31 +36,31 @@ Partial Public Class NuclideSizes
                 .NuclideName = nuclideName,
                 .ChemicalForms =
                     From chemicalFormName In
-                        (From g1 In allSizes
-                         Where g1.NuclideName = nuclideName
-                         Select g1.ChemicalForm).Distinct()
+                        (From nucSize In allSizes
+                         Where nucSize.NuclideName = nuclideName
+                         Select nucSize.ChemicalForm).Distinct()
                     Select New With {
-                        .ChemicalFormName = chemicalFormName.ToString(),
+                        .ChemicalFormName = chemicalFormName,
                         .Sizes =
-                            From g2 In allSizes
-                            Where g2.NuclideName = nuclideName And g2.ChemicalForm = chemicalFormName
-                            Select New With {.Size = g2.Size, .AllowedFms = g2.AllowedFms.Split(","c).ToList()}
+                            From nucSize In allSizes
+                            Where nucSize.NuclideName = nuclideName And nucSize.ChemicalForm = chemicalFormName
+                            Select New With {.Size = nucSize.Size, .AllowedFms = nucSize.AllowedFms.Split(","c).ToList()}
                     }
             }
 
         Dim listOfShapedNucSize As New List(Of ShapedNuclideSize)
-        For Each g1 In shaped
+        For Each nuclide In shaped
 
-            Dim shapedNucSize As New ShapedNuclideSize With {.NuclideName = g1.NuclideName}
+            Dim shapedNucSize As New ShapedNuclideSize With {.NuclideName = nuclide.NuclideName}
 
-            For Each g2 In g1.ChemicalForms
+            For Each form In nuclide.ChemicalForms
 
-                Dim chemicalForm As New ChemicalForm With {.Name = g2.ChemicalFormName}
+                Dim chemicalForm As New ChemicalForm With {.Name = form.ChemicalFormName}
                 ' Each size here splits AllowedFms on commas without trimming spaces, so a Nothing
                 ' field throws at this point.
-                For Each g3 In g2.Sizes
-                    Dim cFormSize As New ChemicalFormSize With {.Size = g3.Size}
-                    cFormSize.AllowedFms = General.EnumNamesToList(Of NuclideFmsType)(g3.AllowedFms)
+                For Each size In form.Sizes
+                    Dim cFormSize As New ChemicalFormSize With {.Size = size.Size}
+                    cFormSize.AllowedFms = General.EnumNamesToList(Of NuclideFmsType)(size.AllowedFms)
                     chemicalForm.Sizes.Add(cFormSize)
                 Next
 
