@@ -36,7 +36,7 @@ Public Class Dataset
 
     End Structure
 
-    'Whenever you change the steps performed in 'LoadFromFileText' and 'GetFileText', make sure this changes appropriately
+    'Whenever you change the steps performed in 'Load' and 'GetFileText', make sure this changes appropriately
     Public Property DatasetVersion As Integer
 
     Public Property FileNamePrefix As String 'dot or empty string; we set this to a dot to show up at the top of a  sorted list
@@ -186,8 +186,7 @@ Public Class Dataset
         ' Twenty midpoints on one line in 10-character columns. Midpoint m starts at column m × 10
         ' + 1; for example, m = 3 starts at column 31.
         For m As Integer = 0 To 19
-            Dim currentMidpoint = GetColumnValue(Of Integer)(lines, line, m * 10 + 1, 10)
-            Midpoints.Add(currentMidpoint)
+            Midpoints.Add(GetColumnValue(Of Integer)(lines, line, m * 10 + 1, 10))
         Next
 
         NextLine(line)
@@ -444,8 +443,7 @@ Public Class Dataset
                 For s As Integer = 0 To .ReleaseRates.Count - 1
                     ' Release rate s starts at column (s + 8) × 10 + 1: 81 for s = 0, 91 for s =
                     ' 1. This matches Load's r × 10 + 81.
-                    Dim ni As Integer = ((s + 8) * 10) + 1
-                    SetColumnValue(lines, line, ni, 10, .ReleaseRates(s).ToScientific, Justfication.Left)
+                    SetColumnValue(lines, line, ((s + 8) * 10) + 1, 10, .ReleaseRates(s).ToScientific, Justfication.Left)
                 Next
             End With
         Next
@@ -507,7 +505,7 @@ Public Class Dataset
         End Select
 
         'Get a string of 35 coefficient values in all zeros for the processor
-        Dim vaporDatLine = ""
+        Dim zeroDoseLine = ""
 
         'Get the dose organ list and the risk organ list
         Dim doseOrganList = GetDoseOrganList.Trim
@@ -523,14 +521,14 @@ Public Class Dataset
         For a = 1 To 35
             ' Built as 35 single-space-separated zeros so ConvertCoefficientLine can split it.
             ' After organ removal, 26 remain, the same as a real dose line.
-            vaporDatLine += "0.000E+00 "
+            zeroDoseLine += "0.000E+00 "
         Next
 
         'hardcoded 15 values for organ risk values, every ingestion, when in 'default state'
-        Dim ingDcfLine = ""
+        Dim zeroRiskLine = ""
         ' Risk lines are never reduced, so 15 zeros stay 15 columns.
         For a = 1 To 15
-            ingDcfLine += "0.000E+00 "
+            zeroRiskLine += "0.000E+00 "
         Next
 
 
@@ -584,7 +582,7 @@ Public Class Dataset
 
                     Else
                         ingGiScaling = currentChainItem.GastrointestinalIngestion
-                        ingsDatLine = ConvertCoefficientLine(vaporDatLine, Dataset.CoefficientOrganSource.DcfIngsDat)
+                        ingsDatLine = ConvertCoefficientLine(zeroDoseLine, Dataset.CoefficientOrganSource.DcfIngsDat)
                     End If
 
 #End Region
@@ -624,7 +622,7 @@ Public Class Dataset
                     Else
                         'return the 35 zeros
                         defaultInhalationValue = currentChainItem.DefaultInhalation
-                        vaporDatLineInh = ConvertCoefficientLine(vaporDatLine, Dataset.CoefficientOrganSource.DcfVaporDat)
+                        vaporDatLineInh = ConvertCoefficientLine(zeroDoseLine, Dataset.CoefficientOrganSource.DcfVaporDat)
                     End If
 
                     ' Every branch above fills defaultInhalationValue; the size branch fills it
@@ -697,7 +695,7 @@ Public Class Dataset
                         ingstionRisk = ConvertCoefficientLine(GetIngestionRisks(riskStartLine, 4), Dataset.CoefficientOrganSource.RiskAny)
                     Else
                         'return the 15 zeros
-                        ingstionRisk = ConvertCoefficientLine(ingDcfLine, Dataset.CoefficientOrganSource.RiskAny)
+                        ingstionRisk = ConvertCoefficientLine(zeroRiskLine, Dataset.CoefficientOrganSource.RiskAny)
                     End If
 
                     SetColumnValue(lines, line, 1, ingstionRisk, Justfication.Left)
@@ -717,23 +715,21 @@ Public Class Dataset
                         riskinhalationrbs = ConvertCoefficientLine(GetRiskInhalation(4, 1D, currentChainItem.GetInhalationChemicalSize(), riskRbsLine), Dataset.CoefficientOrganSource.RiskAny)
                     Else
                         'return the 15 zeros
-                        riskinhalationrbs = ConvertCoefficientLine(ingDcfLine, Dataset.CoefficientOrganSource.RiskAny)
+                        riskinhalationrbs = ConvertCoefficientLine(zeroRiskLine, Dataset.CoefficientOrganSource.RiskAny)
                     End If
 
                     SetColumnValue(lines, line, 1, riskinhalationrbs, Justfication.Left)
 
 
                     NextLine(line)
-                    Dim extRisksText As String = ""
                     ' Risk age index 4 gives column 30 + 36 = 66.
-                    extRisksText = ConvertCoefficientLine(GetExtRisks(currentChainItem.NuclideIndex.ExtRisksRbs, 4), Dataset.CoefficientOrganSource.RiskAny)
+                    Dim extRisksText As String = ConvertCoefficientLine(GetExtRisks(currentChainItem.NuclideIndex.ExtRisksRbs, 4), Dataset.CoefficientOrganSource.RiskAny)
                     SetColumnValue(lines, line, 1, extRisksText, Justfication.Left)
 
                     NextLine(line)
-                    Dim extRisksTextAnnual As String = ""
                     ' The annual external risks are the 15 lines that directly follow the first
                     ' block.
-                    extRisksTextAnnual = ConvertCoefficientLine(GetExtRisks(currentChainItem.NuclideIndex.ExtRisksRbs + 15, 4), Dataset.CoefficientOrganSource.RiskAny)
+                    Dim extRisksTextAnnual As String = ConvertCoefficientLine(GetExtRisks(currentChainItem.NuclideIndex.ExtRisksRbs + 15, 4), Dataset.CoefficientOrganSource.RiskAny)
                     SetColumnValue(lines, line, 1, extRisksTextAnnual, Justfication.Left)
 
 #End Region
@@ -762,9 +758,9 @@ Public Class Dataset
         Dim lineInFile = startLine - 1
 
         ' With an offset of zero or less the loop is skipped. Otherwise it runs exactly
-        ' chemFormOffset times, because ck is checked after each step.
-        Dim chemFormActive = If(chemFormOffset <= 0, True, False)
-        Dim ck = 0
+        ' chemFormOffset times, because formCounter is checked after each step.
+        Dim chemFormActive = chemFormOffset <= 0
+        Dim formCounter = 0
 
         Do While Not chemFormActive
 
@@ -773,8 +769,8 @@ Public Class Dataset
             Else
                 lineInFile = lineInFile + 15
             End If
-            ck += 1
-            If ck = chemFormOffset Then chemFormActive = True
+            formCounter += 1
+            If formCounter = chemFormOffset Then chemFormActive = True
 
 
         Loop
@@ -796,7 +792,7 @@ Public Class Dataset
 
         Dim nuclideInDcfInhDose = False
         Dim formCounter As Integer = 0
-        Dim formFinished = If(chemFormOffset <= 0, True, False)
+        Dim formFinished = chemFormOffset <= 0
 
         Do
             If RTrim(Left(Cap88DcfContext.DcfInhDose.Item(lineInFile), 8)) = name Then
@@ -895,8 +891,7 @@ Public Class Dataset
         ' Split with no arguments splits on each whitespace character. A run of spaces yields
         ' empty entries, which CDec rejects, so values after the 23-character name must be
         ' single-spaced.
-        Dim values = lineText.Split().Select(Function(x) CDec(x)).ToList.Select(Function(x) x * ageCoefficient).ToList
-        Return values
+        Return lineText.Split().Select(Function(x) CDec(x)).ToList.Select(Function(x) x * ageCoefficient).ToList
 
     End Function
 
@@ -1032,7 +1027,7 @@ Public Class Dataset
     ''' nothing.
     ''' </summary>
     Private Function GetRemainderOrganMasses() As List(Of OrganMass)
-        Dim organMasses = New List(Of OrganMass) From _
+        Return New List(Of OrganMass) From _
             {New OrganMass("Thymus", 100, 0.0113), _
              New OrganMass("Thymus", 365, 0.0229), _
              New OrganMass("Thymus", 1825, 0.0296), _
@@ -1093,7 +1088,6 @@ Public Class Dataset
              New OrganMass("ET_Reg", 3650, 0.00708), _
              New OrganMass("ET_Reg", 5475, 0.0121), _
              New OrganMass("ET_Reg", 7300, 0.0155)}
-        Return organMasses
     End Function
 
     Private Function GetRiskInhalation(riskAgeIndex%, ageFactor As Decimal, size As Decimal, rbsLine As Integer) As String
@@ -1132,9 +1126,8 @@ Public Class Dataset
 
         Dim results As New List(Of Decimal)
 
-        Dim x = startLine
         Dim column As Integer = 29 + riskAgeIndex * 9
-        For l As Integer = x To x + 14
+        For l As Integer = startLine To startLine + 14
             results.Add(General.GetColumnValue(Of Decimal)(file, l, column, 8) * ageFactor)
         Next
 
@@ -1192,10 +1185,9 @@ Public Class Dataset
         'total body, righ and left colon, ati)
         If organSource <> CoefficientOrganSource.RiskAny Then RemoveUnneededDoseOrgans(organCoeffs)
 
-        ' Each value is left-padded into a 10-character column, matching the 10-wide column layout
-        ' used everywhere else in the file, e.g. "0.000E+00 ".
-        Dim formatted = String.Join("", organCoeffs.Select(Function(x) x.ToScientific.PadRight(10)))
-        Return formatted
+        ' Each value is padded on the right to a 10-character column, matching the 10-wide column
+        ' layout used everywhere else in the file, e.g. "0.000E+00 ".
+        Return String.Join("", organCoeffs.Select(Function(x) x.ToScientific.PadRight(10)))
     End Function
 
     Private Sub RemoveUnneededDoseOrgans(ByRef list As List(Of String))
@@ -1470,11 +1462,11 @@ Public Class Dataset
         ValidateRange("LidHeight", LidHeight, 25, 10000)
         ValidateRange("AbsoluteHumidity", AbsoluteHumidity, 0.01, 30)
 
-        Dim hd = "Diameter"
-        If SourceType = DatasetSourceType.Area Then hd = "Area"
+        Dim depthLabel = "Diameter"
+        If SourceType = DatasetSourceType.Area Then depthLabel = "Area"
         For s As Integer = 0 To Sources.Count - 1
             ValidateEquality("Sources.Height", "Source Height", Sources(s).Height, EqualityComparisonType.GreaterThanOrEqualTo, 0)
-            ValidateEquality("Sources.Depth", "Source " & hd & " " & (s + 1), Sources(s).Depth, EqualityComparisonType.GreaterThan, 0)
+            ValidateEquality("Sources.Depth", "Source " & depthLabel & " " & (s + 1), Sources(s).Depth, EqualityComparisonType.GreaterThan, 0)
         Next
 
         'Horizontal plume:  01,02,03,04,05,06,07, 02,01,03,04,05,06,07, etc.
@@ -1577,10 +1569,10 @@ Public Class Dataset
     ''' </summary>
     Public Class OrganMass
 
-        Public Sub New(organName$, age%, coefficient As Decimal)
+        Public Sub New(organName$, age%, mass As Decimal)
             Me.OrganName = organName
             Me.Age = age
-            Me.Mass = coefficient
+            Me.Mass = mass
         End Sub
 
         Public Property OrganName As String

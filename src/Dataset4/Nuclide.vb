@@ -9,11 +9,6 @@ Namespace Dataset4
 Public Class Nuclide
 
     Public Structure DefaultValues
-        ''' <summary>
-        ''' A VB structure needs at least one instance member; callers use only the shared
-        ''' defaults.
-        ''' </summary>
-        Private _reserved As Byte
         Public Shared ReadOnly ReleaseRate As Decimal = 0
     End Structure
 

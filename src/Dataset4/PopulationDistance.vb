@@ -31,10 +31,10 @@ Public Class PopulationDistance
         If Index = 0 Then
             Result = (Value * 1000) / 2
         Else
-            Dim Temp1 As Decimal = Value * 1000
+            Dim meters As Decimal = Value * 1000
             ' Needs PopulationFile set whenever Index is above zero.
-            Dim Temp2 As Decimal = Me.PopulationFile.Distances(Index - 1).Value * 1000
-            Result = (Temp1 + Temp2) / 2
+            Dim previousMeters As Decimal = Me.PopulationFile.Distances(Index - 1).Value * 1000
+            Result = (meters + previousMeters) / 2
         End If
         Return Result
     End Function

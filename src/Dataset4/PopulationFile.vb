@@ -18,7 +18,6 @@ Public Class PopulationFile
     ''' Shared ReadOnly fields, read by name through GetDefaultValue.
     ''' </summary>
     Public Structure DefaultValues
-        Private _reserved As Byte
         Public Shared ReadOnly Latitude As Decimal = 0
         Public Shared ReadOnly Longitude As Decimal = 0
         Public Shared ReadOnly Distance As Decimal = 0

@@ -30,7 +30,7 @@ Namespace Dataset4
                 Catch ex As Exception
                     Dim msg As String = "Error. Unable to load population folder. " & ex.Message
                     General.WriteToLog(msg, ex)
-                    exceptionMessage = exceptionMessage & (msg & vbNewLine)
+                    exceptionMessage &= msg & vbNewLine
                 End Try
             End If
 
@@ -45,7 +45,7 @@ Namespace Dataset4
             Catch ex As Exception
                 Dim msg As String = "Error. Unable to load population file. " & ex.Message
                 General.WriteToLog(msg, ex)
-                exceptionMessage = exceptionMessage & (msg & vbNewLine)
+                exceptionMessage &= msg & vbNewLine
             End Try
 
             ' Thrown only after both steps, so subfolder errors never skip this folder's files.

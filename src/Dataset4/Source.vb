@@ -32,11 +32,6 @@ Namespace Dataset4
         End Sub
 
         Public Structure DefaultValues
-            ''' <summary>
-            ''' A VB structure needs at least one instance member; callers use only the shared
-            ''' defaults.
-            ''' </summary>
-            Private _reserved As Byte
             Public Shared ReadOnly Depth As Decimal = 1
             Public Shared ReadOnly Height As Decimal = 10
         End Structure

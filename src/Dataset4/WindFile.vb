@@ -17,7 +17,6 @@ Public Class WindFile
     ''' Shared ReadOnly fields, read by name through GetDefaultValue.
     ''' </summary>
     Public Structure DefaultValues
-        Private _reserved As Byte
         Public Shared ReadOnly Latitude As Decimal = 0
         Public Shared ReadOnly Longitude As Decimal = 0
         Public Shared ReadOnly AveragePeriodTemperature As Decimal = 10

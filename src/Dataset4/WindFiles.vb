@@ -17,8 +17,7 @@ Public Class WindFiles
         Dim errorMessage As String = ""
         If includeSubDirectories Then
             Try
-                Dim dirs() As String = IO.Directory.GetDirectories(directoryName)
-                For Each d As String In dirs
+                For Each d As String In IO.Directory.GetDirectories(directoryName)
                     ' Passing False keeps the list and the running _fileId, so subfolder files are
                     ' numbered before this folder's own. For example, two files in a subfolder get
                     ' 1 and 2, and one top-level file gets 3.
@@ -32,8 +31,7 @@ Public Class WindFiles
         End If
 
         Try
-            Dim files() As String = IO.Directory.GetFiles(directoryName, "*.wnd")
-            For Each f As String In files
+            For Each f As String In IO.Directory.GetFiles(directoryName, "*.wnd")
                 Dim wndFile As New WindFile(ReadTextFile(f), f)
                 wndFile.FileName = f
                 wndFile.FileListId = CStr(_fileId)
