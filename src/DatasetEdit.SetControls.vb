@@ -1,14 +1,6 @@
 Imports System.IO
 Imports Cap88Pc.Conversion
 Imports Cap88Pc.Dataset4
-Imports Cap88Pc.Enums
-Imports Cap88Pc.IO
-Imports Cap88Pc.Cap88Reports
-Imports Cap88Pc.FileProcessing
-Imports Cap88Pc.Interfaces
-Imports Cap88Pc.ReportsCommon
-Imports Cap88Pc.Utilities
-Imports Cap88Pc.Export
 
 Partial Public Class DatasetEdit
     Inherits System.Windows.Forms.Form
