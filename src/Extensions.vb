@@ -117,6 +117,13 @@ Public Module Extensions
         End Select
     End Function
     ''' <summary>
+    ''' Reads a decimal as the database files hold it: with the invariant culture, in plain or
+    ''' exponent form.
+    ''' </summary>
+    <Extension> Public Function ToInvariantDecimal(ByVal value As String) As Decimal
+        Return Decimal.Parse(value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture)
+    End Function
+    ''' <summary>
     ''' Returns the string equivalent of a Boolean value in various formats
     ''' </summary>
     ''' <param name="value">Boolean Value</param>

@@ -14,8 +14,8 @@ Partial Public Class AgriDatas
         Function(x) New AgriData With {
             .StateName = x.Element("STATE").Value,
             .StateAbbr = x.Element("STATE_AB").Value,
-            .BeefDensity = Decimal.Parse(x.Element("BEEF_DEN").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
-            .MilkDensity = Decimal.Parse(x.Element("MILK_DEN").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
-            .VegetationDensity = Decimal.Parse(x.Element("VEG_DEN").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture)}
+            .BeefDensity = x.Element("BEEF_DEN").Value.ToInvariantDecimal,
+            .MilkDensity = x.Element("MILK_DEN").Value.ToInvariantDecimal,
+            .VegetationDensity = x.Element("VEG_DEN").Value.ToInvariantDecimal}
 End Class
 End Namespace

@@ -12,15 +12,15 @@ Partial Public Class AgriSources
     Private Shared ReadOnly RecordFromElement As Func(Of XElement, AgriSource) =
         Function(x) New AgriSource With {
             .FoodSourceType = CType([Enum].Parse(GetType(Dataset3.DatasetFoodSourceType), x.Element("FoodSourceType").Value), Dataset3.DatasetFoodSourceType),
-            .VegetableFractionHomeProduced = Decimal.Parse(x.Element("VegetableFractionHomeProduced").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
-            .VegetableFractionAssessmentArea = Decimal.Parse(x.Element("VegetableFractionAssessmentArea").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
-            .VegetableFractionImported = Decimal.Parse(x.Element("VegetableFractionImported").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
-            .MilkFractionHomeProduced = Decimal.Parse(x.Element("MilkFractionHomeProduced").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
-            .MilkFractionAssessmentArea = Decimal.Parse(x.Element("MilkFractionAssessmentArea").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
-            .MilkFractionImported = Decimal.Parse(x.Element("MilkFractionImported").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
-            .MeatFractionHomeProduced = Decimal.Parse(x.Element("MeatFractionHomeProduced").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
-            .MeatFractionAssessmentArea = Decimal.Parse(x.Element("MeatFractionAssessmentArea").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
-            .MeatFractionImported = Decimal.Parse(x.Element("MeatFractionImported").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture)}
+            .VegetableFractionHomeProduced = x.Element("VegetableFractionHomeProduced").Value.ToInvariantDecimal,
+            .VegetableFractionAssessmentArea = x.Element("VegetableFractionAssessmentArea").Value.ToInvariantDecimal,
+            .VegetableFractionImported = x.Element("VegetableFractionImported").Value.ToInvariantDecimal,
+            .MilkFractionHomeProduced = x.Element("MilkFractionHomeProduced").Value.ToInvariantDecimal,
+            .MilkFractionAssessmentArea = x.Element("MilkFractionAssessmentArea").Value.ToInvariantDecimal,
+            .MilkFractionImported = x.Element("MilkFractionImported").Value.ToInvariantDecimal,
+            .MeatFractionHomeProduced = x.Element("MeatFractionHomeProduced").Value.ToInvariantDecimal,
+            .MeatFractionAssessmentArea = x.Element("MeatFractionAssessmentArea").Value.ToInvariantDecimal,
+            .MeatFractionImported = x.Element("MeatFractionImported").Value.ToInvariantDecimal}
 
     Public Overrides Function GetOne(ByVal recordId As String) As AgriSource
         ' Enum.Parse here is case-sensitive and throws ArgumentException for a name that is not a

@@ -13,10 +13,10 @@ Partial Public Class NuclideClasses
         Function(x) New NuclideClass With {
             .NuclideName = x.Element("NuclideName").Value,
             .Fms = x.Element("Fms").Value,
-            .SurfaceRemovalRateConstant = Decimal.Parse(x.Element("SurfaceRemovalRateConstant").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
-            .ScavengingCoefficient = Decimal.Parse(x.Element("ScavengingCoefficient").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
-            .DepositionVelocity = Decimal.Parse(x.Element("DepositionVelocity").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
-            .GravitationalVelocity = Decimal.Parse(x.Element("GravitationalVelocity").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture)}
+            .SurfaceRemovalRateConstant = x.Element("SurfaceRemovalRateConstant").Value.ToInvariantDecimal,
+            .ScavengingCoefficient = x.Element("ScavengingCoefficient").Value.ToInvariantDecimal,
+            .DepositionVelocity = x.Element("DepositionVelocity").Value.ToInvariantDecimal,
+            .GravitationalVelocity = x.Element("GravitationalVelocity").Value.ToInvariantDecimal}
 
     Public Overrides Function GetOne(ByVal nuclidePlusFms As String) As NuclideClass
         ' Uses the base lookup, so the key must match the trimmed, comma-joined form with the same

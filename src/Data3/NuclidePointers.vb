@@ -10,7 +10,7 @@ Partial Public Class NuclidePointers
     ''' Element names are matched case-sensitively and exactly as written, including lower-case
     ''' def_cform, def_fms, def_class and the spelling lamda. Any missing element makes .Value
     ''' throw, and the record is not built. Text fields are taken as they are, and numeric ones go
-    ''' through CInt or Decimal.Parse.
+    ''' through CInt or ToInvariantDecimal.
     ''' </summary>
     Private Shared ReadOnly RecordFromElement As Func(Of XElement, NuclidePointer) =
         Function(x) New NuclidePointer With {
@@ -27,21 +27,21 @@ Partial Public Class NuclidePointers
             .Year = CInt(x.Element("YEAR").Value),
             .Week = CInt(x.Element("WEEK").Value),
             .Day = CInt(x.Element("DAY").Value),
-            .RadiationRisk1 = Decimal.Parse(x.Element("RADRISK1").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
+            .RadiationRisk1 = x.Element("RADRISK1").Value.ToInvariantDecimal,
             .IngRecord = CInt(x.Element("ING_RECORD").Value),
-            .RadiationRisk2 = Decimal.Parse(x.Element("RADRISK2").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
+            .RadiationRisk2 = x.Element("RADRISK2").Value.ToInvariantDecimal,
             .NrRecords = CInt(x.Element("NR_RECS").Value),
             .NumberInhalation = CInt(x.Element("NUM_INH").Value),
             .DefaultSize = CInt(x.Element("DEF_SIZE").Value),
-            .DefaultInhalation = Decimal.Parse(x.Element("DEF_INH").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
-            .GastrointestinalIngestion = Decimal.Parse(x.Element("GI_ING").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
+            .DefaultInhalation = x.Element("DEF_INH").Value.ToInvariantDecimal,
+            .GastrointestinalIngestion = x.Element("GI_ING").Value.ToInvariantDecimal,
             .DefaultChemicalForm = x.Element("def_cform").Value,
             .DefaultFms = x.Element("def_fms").Value,
             .DefaultClass = x.Element("def_class").Value,
-            .Bvs = Decimal.Parse(x.Element("B_vs").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
-            .Bvas = Decimal.Parse(x.Element("B_vas").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
-            .Fm = Decimal.Parse(x.Element("F_m").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
-            .Ff = Decimal.Parse(x.Element("F_f").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
-            .Lambda = Decimal.Parse(x.Element("lamda").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture)}
+            .Bvs = x.Element("B_vs").Value.ToInvariantDecimal,
+            .Bvas = x.Element("B_vas").Value.ToInvariantDecimal,
+            .Fm = x.Element("F_m").Value.ToInvariantDecimal,
+            .Ff = x.Element("F_f").Value.ToInvariantDecimal,
+            .Lambda = x.Element("lamda").Value.ToInvariantDecimal}
 End Class
 End Namespace

@@ -14,8 +14,8 @@ Partial Public Class AgriDatas
         Function(x) New AgriData With {
             .StateName = x.Element("StateName").Value,
             .StateAbbr = x.Element("StateAbbr").Value,
-            .BeefDensity = Decimal.Parse(x.Element("BeefDensity").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
-            .MilkDensity = Decimal.Parse(x.Element("MilkDensity").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
-            .VegetationDensity = Decimal.Parse(x.Element("VegetationDensity").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture)}
+            .BeefDensity = x.Element("BeefDensity").Value.ToInvariantDecimal,
+            .MilkDensity = x.Element("MilkDensity").Value.ToInvariantDecimal,
+            .VegetationDensity = x.Element("VegetationDensity").Value.ToInvariantDecimal}
 End Class
 End Namespace

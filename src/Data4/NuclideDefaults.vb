@@ -14,11 +14,11 @@ Partial Public Class NuclideDefaults
         Function(x) New NuclideDefault With {
             .ElementName = x.Element("ElementName").Value,
             .AtomicWeight = CInt(x.Element("AtomicWeight").Value),
-            .GastrointestinalIngestion = Decimal.Parse(x.Element("GastrointestinalIngestion").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
-            .DefaultInhalation = Decimal.Parse(x.Element("DefaultInhalation").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
-            .VegetableXfer = Decimal.Parse(x.Element("VegetableXfer").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
-            .ForageXfer = Decimal.Parse(x.Element("ForageXfer").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
-            .MilkXfer = Decimal.Parse(x.Element("MilkXfer").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture),
-            .BeefXfer = Decimal.Parse(x.Element("BeefXfer").Value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture)}
+            .GastrointestinalIngestion = x.Element("GastrointestinalIngestion").Value.ToInvariantDecimal,
+            .DefaultInhalation = x.Element("DefaultInhalation").Value.ToInvariantDecimal,
+            .VegetableXfer = x.Element("VegetableXfer").Value.ToInvariantDecimal,
+            .ForageXfer = x.Element("ForageXfer").Value.ToInvariantDecimal,
+            .MilkXfer = x.Element("MilkXfer").Value.ToInvariantDecimal,
+            .BeefXfer = x.Element("BeefXfer").Value.ToInvariantDecimal}
 End Class
 End Namespace
