@@ -145,7 +145,7 @@ Public Class MDIParent
         End If
     End Sub
     Private Sub menuFileExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuFileExit.Click
-        Application.Exit()
+        Me.Close()
     End Sub
     Private Sub menuHelpAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuHelpAbout.Click
 

@@ -114,4 +114,16 @@ Public Class StartTests
             Assert.DoesNotContain("SampleA.wnd", entries())
         End Using
     End Sub
+
+    <Fact>
+    Public Sub FileExitWithADatasetOpenClosesTheMainWindow()
+        UseSampleFiles(False)
+        Using parent As New MDIParent
+            Dim menuFile = CType(parent.MainMenuStrip.Items("menuFile"), ToolStripMenuItem)
+            menuFile.DropDownItems("menuFileNew").PerformClick()
+            Assert.Single(parent.MdiChildren.OfType(Of DatasetEdit))
+            menuFile.DropDownItems("menuFileExit").PerformClick()
+            Assert.True(parent.IsDisposed)
+        End Using
+    End Sub
 End Class
