@@ -14,7 +14,7 @@ Public Module DataGridViewMethods
         grid.RowCount = 4
         grid.ColumnCount = 5
         SetGridDefaultColumnWidth(grid, 80)
-        SetGridDefaultValues(grid, 0)
+        SetGridDefaultValues(grid, 0D)
         For i = 0 To grid.ColumnCount - 1
             grid.Columns(i).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             grid.Columns(i).DefaultCellStyle.Format = "0."
@@ -41,7 +41,7 @@ Public Module DataGridViewMethods
             ' Two decimals are shown, so 1.5 displays as 1.50.
             grid.Columns(i).DefaultCellStyle.Format = "0.00"
         Next
-        SetGridDefaultValues(grid, 0)
+        SetGridDefaultValues(grid, 0D)
         SetGridNonSortable(grid)
         FitGridToCells(grid)
     End Sub
@@ -92,7 +92,7 @@ Public Module DataGridViewMethods
             grid.Columns(i).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             grid.Columns(i).DefaultCellStyle.Format = "0.00"
         Next
-        SetGridDefaultValues(grid, 0)
+        SetGridDefaultValues(grid, 0D)
         SetGridNonSortable(grid)
         FitGridToCells(grid)
     End Sub

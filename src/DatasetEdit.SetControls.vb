@@ -199,7 +199,7 @@ Partial Public Class DatasetEdit
                 Next
 				If plumeType = DatasetPlumeType.None Then
 					' With no plume rise, every cell is zeroed and the grid is locked.
-					grdPlumes.SetGridDefaultValues(0)
+					grdPlumes.SetGridDefaultValues(0D)
 					grdPlumes.EnableDisableGrid(False)
 				End If
         End Select

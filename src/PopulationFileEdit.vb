@@ -308,8 +308,8 @@ Public Class PopulationFileEdit
     ''' <summary>Sets all controls according to fields in object.</summary>
     Private Sub SetControlsFromFile(ByVal popFile As Dataset4.PopulationFile)
         ' Location tab
-        SetGridDefaultValues(grdPopulationDistances, 0)
-        SetGridDefaultValues(grdPopulationMidpoints, 0)
+        SetGridDefaultValues(grdPopulationDistances, 0D)
+        SetGridDefaultValues(grdPopulationMidpoints, 0D)
         lblNrads.Text = "0"
         txtName.Text = popFile.Name
         txtLocation.Text = popFile.Location
@@ -381,7 +381,7 @@ Public Class PopulationFileEdit
 
         ' Zeroes every direction cell before copying, so columns beyond the file's distances read
         ' as 0.
-        SetGridDefaultValues(grdDirectionValues, 0)
+        SetGridDefaultValues(grdDirectionValues, 0D)
 
         ' The 16 rows are indexed by PopulationDirection values 0 to 15.
         For dirRow As Dataset4.PopulationDirection = Dataset4.PopulationDirection.N To Dataset4.PopulationDirection.NNE

@@ -164,6 +164,20 @@ Public Class DatasetEditTests
         Assert.EndsWith(" East", New Dataset4.Dataset(File.ReadAllText(SampleDataset())).FacilityName)
     End Sub
 
+    ''' <summary>A fraction typed into a cell that starts at zero, committed as the grid's CellLeave does.</summary>
+    <Fact>
+    Public Sub FractionTypedIntoANewSourceCellIsKept()
+        Dim form = NewDataset()
+        SelectTab(form, "Source")
+        Find(Of ComboBox)(form, "cboSourceCount").SelectedItem = "2"
+        Dim grid = Find(Of DataGridView)(form, "grdSources")
+        grid.CurrentCell = grid.Rows(1).Cells(1)
+        grid.BeginEdit(True)
+        grid.EditingControl.Text = "0.5"
+        grid.CommitEdit(DataGridViewDataErrorContexts.Commit)
+        Assert.Equal(0.5D, form.GetDataset().Sources(1).Depth)
+    End Sub
+
     <Fact>
     Public Sub NuclidesAreAddedWithTheirChainRemovedAndDeletedWhenAllTheirRatesAreZero()
         Dim form = NewDataset()
